@@ -1,0 +1,273 @@
+Imports System.IO
+
+''' <summary>
+''' Backup and restore share the module fields below. StartBackup sets them before starting a
+''' worker, and the worker reads them on its own thread.
+''' </summary>
+Module ZipBackup
+#Region "Zip Backup Functions"
+    'Zip Backup Functions Variables
+    Private backupFilePath As String
+    Private folderPath As String
+
+    Private backupWorker As System.ComponentModel.BackgroundWorker
+    Private restoreWorker As System.ComponentModel.BackgroundWorker
+    Private extraWorker As System.ComponentModel.BackgroundWorker
+    Private backupName As String
+
+    'ZipBackup Functions
+    'The ZipBackup Routine
+    Private Sub BackupWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
+        If backupWorker.CancellationPending Then
+            e.Cancel = True
+            Exit Sub
+        Else
+            worker.ReportProgress(10)
+            Dim outputFile As IO.FileStream = IO.File.Create(backupFilePath)
+            Dim zipStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(outputFile)
+            ' AddFolderToZip sets level 2 before each entry, so this level never applies to a
+            ' written entry.
+            zipStream.SetLevel(3)
+            zipStream.Password = ""
+            worker.ReportProgress(30)
+            Dim folderLength As Integer = folderPath.Length
+            Dim separatorOffset As Integer
+            If folderPath.EndsWith("\") Then
+                separatorOffset = 0
+            Else
+                separatorOffset = 1
+            End If
+            ' Example: "C:\Data" has length 7, plus 1 for the separator, giving 8, so
+            ' "C:\Data\a.txt" is stored as "a.txt". "C:\Data\" gives 8 + 0 for the same result.
+            Dim prefixLength As Integer = folderLength + separatorOffset
+            AddFolderToZip(folderPath, zipStream, prefixLength)
+            worker.ReportProgress(70)
+            ' Makes Close also close the output FileStream.
+            zipStream.IsStreamOwner = True
+            zipStream.Close()
+            worker.ReportProgress(100)
+        End If
+    End Sub
+    ''' <summary>
+    ''' Ranges are 11-25, 26-50, 51-75 and 76-100, and 10 or less changes nothing. Backup reports
+    ''' 10, 30, 70 and 100, so the first image never shows for it.
+    ''' </summary>
+    Private Sub BackupWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
+        If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Thumbnail
+        ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Footer
+        ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Watermark
+        ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Placeholder
+        End If
+    End Sub
+    ''' <summary>
+    ''' Every outcome calls ik. Only a normal finish shows the info message.
+    ''' </summary>
+    Private Sub BackupWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Cancelled Then
+            My.Forms.bn.ik()
+        ElseIf e.Error IsNot Nothing Then
+            My.Forms.bn.ik()
+        Else
+            InfoDialog.ShowInfoMessage()
+            My.Forms.bn.ik()
+        End If
+    End Sub
+
+    'ZipRestored Functions
+    Private Sub RestoreWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
+        If restoreWorker.CancellationPending Then
+            e.Cancel = True
+            Exit Sub
+        Else
+            Dim zip As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
+            Try
+                Dim inputFile As IO.FileStream = IO.File.OpenRead(backupFilePath)
+                zip = New ICSharpCode.SharpZipLib.Zip.ZipFile(inputFile)
+                If Not String.IsNullOrEmpty("") Then
+                    zip.Password = ""
+                End If
+                'Force Check
+                If zip.ZipFileComment.ToString <> backupName AndAlso (zip.ZipFileComment.ToString <> "" And zip.ZipFileComment.ToString <> "PROVA COMMENTO") Then
+                    MessageBox.Show(String.Format("You have choosed {0}, but the backup file is associated to {1}", backupName, zip.ZipFileComment.ToString))
+                    Exit Sub
+                End If
+                worker.ReportProgress(20)
+                ' The trailing separator keeps the prefix test from matching a sibling such as
+                ' "C:\Data2" for base "C:\Data".
+                Dim baseFullPath As String = IO.Path.GetFullPath(folderPath)
+                If Not baseFullPath.EndsWith(IO.Path.DirectorySeparatorChar.ToString()) Then
+                    baseFullPath &= IO.Path.DirectorySeparatorChar.ToString()
+                End If
+                For Each entry As ICSharpCode.SharpZipLib.Zip.ZipEntry In zip
+                    If Not entry.IsFile Then
+                        Continue For
+                    End If
+                    Dim entryName As String = entry.Name
+                    Dim buffer As Byte() = New Byte(4095) {}
+                    Dim targetPath As String = IO.Path.GetFullPath(IO.Path.Combine(folderPath, entryName))
+                    ' Entries whose resolved path lands outside the target folder, such as "..\x",
+                    ' are skipped.
+                    If Not targetPath.StartsWith(baseFullPath, StringComparison.OrdinalIgnoreCase) Then
+                        Continue For
+                    End If
+                    Dim entryStream As Stream = zip.GetInputStream(entry)
+                    Dim targetDirectory As String = IO.Path.GetDirectoryName(targetPath)
+
+                    If targetDirectory.Length > 0 Then
+                        IO.Directory.CreateDirectory(targetDirectory)
+                    End If
+                    ' Skip desktop.ini
+                    If Not targetPath.Contains("desktop.ini") Then
+                        ' Paths containing "desktop.ini" anywhere are not written. The match is
+                        ' case-sensitive.
+                        Using output As FileStream = IO.File.Create(targetPath)
+                            ICSharpCode.SharpZipLib.Core.StreamUtils.Copy(entryStream, output, buffer)
+                        End Using
+                    End If
+                Next
+                worker.ReportProgress(40)
+            Finally
+                If zip IsNot Nothing Then
+                    ' Runs whenever the archive was opened, even after an early exit or an
+                    ' exception, so 100 is always the last report.
+                    worker.ReportProgress(100)
+                    ' Makes Close also release the input FileStream.
+                    zip.IsStreamOwner = True
+                    zip.Close()
+                End If
+            End Try
+        End If
+    End Sub
+    Private Sub RestoreWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
+        If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Thumbnail
+        ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Footer
+        ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Watermark
+        ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
+            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Placeholder
+        End If
+    End Sub
+    Private Sub RestoreWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Cancelled Then
+            My.Forms.bn.ik()
+        ElseIf e.Error IsNot Nothing Then
+            My.Forms.bn.ik()
+        Else
+            InfoDialog.ShowInfoMessage()
+            My.Forms.bn.ik()
+        End If
+    End Sub
+
+#End Region
+
+    Public Sub AddBackupItem(item As String)
+        My.Forms.bn.__n4e07408562bedb8b60ce05c1.Items.Add(item)
+    End Sub
+    ''' <summary>
+    ''' Refuses while a process with the given name is running, and requires the folder to exist.
+    ''' The checked option picks backup, through a save dialog preset to the name, or restore,
+    ''' through an open dialog.
+    ''' </summary>
+    Public Sub StartBackup(name As String, processName As String, folder As String)
+        backupName = name
+        Dim targetFolder As String = folder
+        Dim processes As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcesses()
+        For index As Integer = 0 To processes.Length - 1
+
+            ' The comparison ignores case.
+            If UCase(processes(index).ProcessName) = UCase(processName) Then
+                Dim parts As String() = New String() {LocalizedText.UiText22, " ", backupName, " ", LocalizedText.UiText23}
+                Dim answer As DialogResult = MessageBox.Show(String.Concat(parts))
+                My.Forms.bn.ik()
+                Exit Sub
+            Else
+                Continue For
+            End If
+        Next
+        If My.Computer.FileSystem.DirectoryExists(targetFolder) Then
+            If My.Forms.bn.__nef2d127de37b942baad06145.Checked Then
+                Try
+                    My.Forms.bn.__nbbf3f11cb5b43e700273a78d.FileName = backupName
+                    If My.Forms.bn.__nbbf3f11cb5b43e700273a78d.ShowDialog = DialogResult.OK Then
+                        ' If the worker is already busy, the request is dropped without notice.
+                        If backupWorker.IsBusy <> True Then
+                            My.Forms.bn.__ne7f6c011776e8db7cd330b54.Enabled = False
+                            folderPath = targetFolder
+                            backupFilePath = My.Forms.bn.__nbbf3f11cb5b43e700273a78d.FileName
+                            backupWorker.RunWorkerAsync()
+                        End If
+                    Else
+                        My.Forms.bn.ik()
+                        Exit Sub
+                    End If
+                Catch exception As Exception
+                    ' if the file cannot be created.
+                    Console.Error.WriteLine("exception: {0}", exception.ToString())
+                End Try
+            ElseIf My.Forms.bn.__n4b227777d4dd1fc61c6f884f.Checked Then
+                Try
+                    If My.Forms.bn.__n3973e022e93220f9212c18d0.ShowDialog = DialogResult.OK Then
+                        If restoreWorker.IsBusy <> True Then
+                            My.Forms.bn.__ne7f6c011776e8db7cd330b54.Enabled = False
+                            folderPath = targetFolder
+                            backupFilePath = My.Forms.bn.__n3973e022e93220f9212c18d0.FileName
+                            restoreWorker.RunWorkerAsync()
+                        End If
+                    Else
+                        My.Forms.bn.ik()
+                        Exit Sub
+                    End If
+                Catch exception As Exception
+                    ' if the file cannot be created.
+                    Console.Error.WriteLine("exception: {0}", exception.ToString())
+                End Try
+            End If
+        Else
+            MessageBox.Show(LocalizedText.UiText24, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Writes this folder's files first, then recurses into subfolders. Empty folders produce no
+    ''' entries.
+    ''' </summary>
+    Private Sub AddFolderToZip(folder As String, zipStream As ICSharpCode.SharpZipLib.Zip.ZipOutputStream, prefixLength As Integer)
+        Dim files As String() = Directory.GetFiles(folder)
+        For Each filePath As String In files
+            Dim info As System.IO.FileInfo = New FileInfo(filePath)
+            ' Relies on every file path starting with the root folder path that prefixLength was
+            ' built from.
+            Dim entryName As String = filePath.Substring(prefixLength)
+            entryName = ICSharpCode.SharpZipLib.Zip.ZipEntry.CleanName(entryName)
+            Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(entryName)
+            entry.DateTime = info.LastWriteTime
+            ' Entries are written without Zip64, so the 32-bit zip size limits apply.
+            zipStream.UseZip64 = ICSharpCode.SharpZipLib.Zip.UseZip64.Off
+            zipStream.SetLevel(2)
+            ' Setting the size before PutNextEntry puts it in the entry header.
+            entry.Size = info.Length
+            zipStream.PutNextEntry(entry)
+            ' Sets the archive comment that restore checks. If the tree has no files, this is
+            ' never called and the comment stays empty, which restore accepts for any name.
+            zipStream.SetComment(backupName)
+            Dim buffer As Byte() = New Byte(4095) {}
+            Using input As FileStream = File.OpenRead(filePath)
+                ICSharpCode.SharpZipLib.Core.StreamUtils.Copy(input, zipStream, buffer)
+            End Using
+            zipStream.CloseEntry()
+        Next
+        Dim folders As String() = Directory.GetDirectories(folder)
+        For Each subFolder As String In folders
+            AddFolderToZip(subFolder, zipStream, prefixLength)
+        Next
+    End Sub
+End Module
