@@ -10,6 +10,11 @@ Module ArchiveJobs
     Dim unzipWorker As BackgroundWorker
     Dim spareWorker As BackgroundWorker
 
+    Sub New()
+        zipWorker = ZipBackup.CreateWorker(AddressOf ZipWorker_DoWork, AddressOf ZipWorker_ProgressChanged, AddressOf ZipWorker_RunWorkerCompleted)
+        unzipWorker = ZipBackup.CreateWorker(AddressOf UnzipWorker_DoWork, AddressOf UnzipWorker_ProgressChanged, AddressOf UnzipWorker_RunWorkerCompleted)
+    End Sub
+
     Private Sub ZipWorker_DoWork(ByVal e As Object, ByVal f As DoWorkEventArgs)
         ' This method will run on a thread other than the UI thread.
         ' Be sure not to manipulate any Windows Forms controls created
@@ -62,12 +67,12 @@ Module ArchiveJobs
         ' This method will be called when the worker has completed or be cancelled
         ' All the Visual controls are available here
         If f.Cancelled Then
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         ElseIf f.Error IsNot Nothing Then
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         End If
     End Sub
 
@@ -138,17 +143,17 @@ Module ArchiveJobs
     Private Sub UnzipWorker_RunWorkerCompleted(ByVal e As Object, ByVal f As RunWorkerCompletedEventArgs)
 
         If f.Cancelled Then
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         ElseIf f.Error IsNot Nothing Then
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
-            My.Forms.MainForm.Button1.Enabled = True
+            My.Forms.MainForm.StartButton.Enabled = True
         End If
     End Sub
 
     Public Sub AddComboItem(ByVal item As String)
-        My.Forms.MainForm.ComboBox1.Items.Add(item)
+        My.Forms.MainForm.ModList.Items.Add(item)
     End Sub
 
     Public Sub StartArchiveOperation(ByVal archiveName As String, ByVal processName As String, ByVal folderPath As String)
@@ -168,13 +173,13 @@ Module ArchiveJobs
         Next i
         If My.Computer.FileSystem.DirectoryExists(folder) Then
             ' CheckBox1 takes precedence over CheckBox2. If neither is checked, nothing happens.
-            If My.Forms.MainForm.CheckBox1.Checked Then
+            If My.Forms.MainForm.ProfilesBackupFile.Checked Then
                 Try
                     My.Forms.MainForm.SaveFileDialog1.FileName = fileName
                     ' The IsBusy test prevents a second run from starting. The shared fields are
                     ' set before RunWorkerAsync because DoWork reads them.
                     If My.Forms.MainForm.SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not zipWorker.IsBusy Then
-                        My.Forms.MainForm.Button1.Enabled = False
+                        My.Forms.MainForm.StartButton.Enabled = False
                         sourceFolder = folder
                         archivePath = My.Forms.MainForm.SaveFileDialog1.FileName
                         zipWorker.RunWorkerAsync()
@@ -182,12 +187,12 @@ Module ArchiveJobs
                 Catch myException As Exception
                     Console.Error.WriteLine("exception: {0}", myException.ToString())
                 End Try
-            ElseIf My.Forms.MainForm.CheckBox2.Checked Then
+            ElseIf My.Forms.MainForm.ModuleInfoBackupfile.Checked Then
                 Try
-                    If My.Forms.MainForm.OpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not unzipWorker.IsBusy Then
-                        My.Forms.MainForm.Button1.Enabled = False
+                    If My.Forms.MainForm.ModuleinfoOpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not unzipWorker.IsBusy Then
+                        My.Forms.MainForm.StartButton.Enabled = False
                         sourceFolder = folder
-                        archivePath = My.Forms.MainForm.OpenFileDialog1.FileName
+                        archivePath = My.Forms.MainForm.ModuleinfoOpenFileDialog1.FileName
                         unzipWorker.RunWorkerAsync()
                     End If
                 Catch myException As Exception

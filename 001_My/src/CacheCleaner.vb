@@ -10,8 +10,8 @@ Module CacheCleaner
     ''' duplicate rows.
     ''' </summary>
     Public Sub ClearResultLists()
-        My.Forms.mainform.OptimizerInfoListBox.Items.Clear()
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Clear()
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Clear()
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Clear()
     End Sub
 
     ''' <summary>
@@ -50,19 +50,19 @@ Module CacheCleaner
         Dim FirefoxOptimizationValues As New optimization.FirefoxClass
         FirefoxOptimizationValues = Optimizer.FirefoxOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & FirefoxOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & FirefoxOptimizationValues.DefaultProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & FirefoxOptimizationValues.ProfileFolderSize)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & FirefoxOptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & FirefoxOptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & FirefoxOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & FirefoxOptimizationValues.DefaultProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & FirefoxOptimizationValues.ProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & FirefoxOptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & FirefoxOptimizationValues.LocalProfileFolderSize)
 
         ' The second argument True adds the entry ticked. Every refresh therefore re-ticks all
         ' entries, including after a clean.
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Crash Reports: " & FirefoxOptimizationValues.CrashReportsSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Bookmark Backups: " & FirefoxOptimizationValues.BookmarkbackupsSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Mini Dumps: " & FirefoxOptimizationValues.MiniDumpsSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.ze() & FirefoxOptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.zf() & FirefoxOptimizationValues.ThumbnailFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Crash Reports: " & FirefoxOptimizationValues.CrashReportsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Bookmark Backups: " & FirefoxOptimizationValues.BookmarkbackupsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Mini Dumps: " & FirefoxOptimizationValues.MiniDumpsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.ze() & FirefoxOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.zf() & FirefoxOptimizationValues.ThumbnailFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -76,7 +76,7 @@ Module CacheCleaner
 
         ' Paths and sizes are taken from the shared Optimizer as they stand at this call.
         FirefoxOptimizationValues = Optimizer.FirefoxOptimization
-        FirefoxOptimizationCheckedValues = My.Forms.mainform.OptimizerCheckedListBox.CheckedItems
+        FirefoxOptimizationCheckedValues = My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.CheckedItems
 
         Dim crashreports_checked As Boolean = False
         Dim bookmarkbackups_checked As Boolean = False
@@ -208,15 +208,15 @@ Module CacheCleaner
         Dim OperaOptimizationValues As New optimization.OperaClass
         OperaOptimizationValues = Optimizer.OperaOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & OperaOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.ProfileFolderText & ": " & OperaOptimizationValues.ProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & OperaOptimizationValues.ProfileFolderSize)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & OperaOptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & OperaOptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & OperaOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.ProfileFolderText & ": " & OperaOptimizationValues.ProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & OperaOptimizationValues.ProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & OperaOptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & OperaOptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Cache: " & OperaOptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Media Cache: " & OperaOptimizationValues.MediaCacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.zn() & OperaOptimizationValues.OldVersionsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Cache: " & OperaOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Media Cache: " & OperaOptimizationValues.MediaCacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.zn() & OperaOptimizationValues.OldVersionsSize, True)
     End Sub
 
     ''' <summary>
@@ -228,7 +228,7 @@ Module CacheCleaner
         Dim OperaOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         OperaOptimizationValues = Optimizer.OperaOptimization
-        OperaOptimizationCheckedValues = My.Forms.mainform.OptimizerCheckedListBox.CheckedItems
+        OperaOptimizationCheckedValues = My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.CheckedItems
 
         Dim cache_checked As Boolean = False
         Dim media_cache_checked As Boolean = False
@@ -316,15 +316,15 @@ Module CacheCleaner
         Dim PaleMoonOptimizationValues As New optimization.PaleMoonClass
         PaleMoonOptimizationValues = Optimizer.PaleMoonOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & PaleMoonOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & PaleMoonOptimizationValues.DefaultProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & PaleMoonOptimizationValues.ProfileFolderSize)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & PaleMoonOptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & PaleMoonOptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & PaleMoonOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & PaleMoonOptimizationValues.DefaultProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & PaleMoonOptimizationValues.ProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & PaleMoonOptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & PaleMoonOptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Bookmark Backups: " & PaleMoonOptimizationValues.BookmarkbackupsSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Cache: " & PaleMoonOptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Thumbnails: " & PaleMoonOptimizationValues.ThumbnailFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Bookmark Backups: " & PaleMoonOptimizationValues.BookmarkbackupsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Cache: " & PaleMoonOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Thumbnails: " & PaleMoonOptimizationValues.ThumbnailFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -336,7 +336,7 @@ Module CacheCleaner
         Dim PaleMoonOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         PaleMoonOptimizationValues = Optimizer.PaleMoonOptimization
-        PaleMoonOptimizationCheckedValues = My.Forms.mainform.OptimizerCheckedListBox.CheckedItems
+        PaleMoonOptimizationCheckedValues = My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.CheckedItems
 
         Dim crashreports_checked As Boolean = False
         Dim bookmarkbackups_checked As Boolean = False
@@ -417,15 +417,15 @@ Module CacheCleaner
         Dim IceDragonOptimizationValues As New optimization.IceDragonClass
         IceDragonOptimizationValues = Optimizer.ComodoIceDragonOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & IceDragonOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & IceDragonOptimizationValues.DefaultProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & IceDragonOptimizationValues.ProfileFolderSize)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & IceDragonOptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & IceDragonOptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & IceDragonOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.DefaultProfileFolderText & ": " & IceDragonOptimizationValues.DefaultProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.ProfileFolderSizeText & ": " & IceDragonOptimizationValues.ProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & IceDragonOptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & IceDragonOptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Bookmark Backups: " & IceDragonOptimizationValues.BookmarkbackupsSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.ze() & IceDragonOptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.zf() & IceDragonOptimizationValues.ThumbnailFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Bookmark Backups: " & IceDragonOptimizationValues.BookmarkbackupsSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.ze() & IceDragonOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.zf() & IceDragonOptimizationValues.ThumbnailFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -437,7 +437,7 @@ Module CacheCleaner
         Dim IceDragonOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         IceDragonOptimizationValues = Optimizer.ComodoIceDragonOptimization
-        IceDragonOptimizationCheckedValues = My.Forms.mainform.OptimizerCheckedListBox.CheckedItems
+        IceDragonOptimizationCheckedValues = My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.CheckedItems
 
         Dim crashreports_checked As Boolean = False
         Dim bookmarkbackups_checked As Boolean = False
@@ -516,11 +516,11 @@ Module CacheCleaner
         Dim DragonOptimizationValues As New optimization.DragonClass
         DragonOptimizationValues = Optimizer.ComodoDragonOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & DragonOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & DragonOptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & DragonOptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & DragonOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & DragonOptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & DragonOptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Cache: " & DragonOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Cache: " & DragonOptimizationValues.CacheFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -533,7 +533,7 @@ Module CacheCleaner
 
         ' The tick is read by position, so this relies on ShowDragonSizes having added the cache
         ' entry first. With an empty list the call throws ArgumentOutOfRangeException.
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(0) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             ' There is no Try here, so an exception from any delete leaves the method before
             ' ShowDragonSizes runs and reaches the caller.
@@ -561,11 +561,11 @@ Module CacheCleaner
         Dim MaxthonOptimizationValues As New optimization.MaxthonClass
         MaxthonOptimizationValues = Optimizer.MaxthonOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & MaxthonOptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & MaxthonOptimizationValues.ProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & MaxthonOptimizationValues.ProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & MaxthonOptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & MaxthonOptimizationValues.ProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & MaxthonOptimizationValues.ProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Cache: " & MaxthonOptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Cache: " & MaxthonOptimizationValues.CacheFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -577,7 +577,7 @@ Module CacheCleaner
 
         ' The tick is read by position and relies on ShowMaxthonSizes adding the cache entry
         ' first. An exception from a delete skips the refresh and reaches the caller.
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(0) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(MaxthonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
@@ -603,13 +603,13 @@ Module CacheCleaner
         Dim GoogleChrome_OptimizationValues As New optimization.GoogleChromeClass
         GoogleChrome_OptimizationValues = Optimizer.GoogleChromeOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChrome_OptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & GoogleChrome_OptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & GoogleChrome_OptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChrome_OptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & GoogleChrome_OptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & GoogleChrome_OptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Cache: " & GoogleChrome_OptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Application Cache: " & GoogleChrome_OptimizationValues.ApplicationCacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add("Media Cache: " & GoogleChrome_OptimizationValues.MediaCacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Cache: " & GoogleChrome_OptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Application Cache: " & GoogleChrome_OptimizationValues.ApplicationCacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add("Media Cache: " & GoogleChrome_OptimizationValues.MediaCacheFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -623,7 +623,7 @@ Module CacheCleaner
         ' Positions 0, 1 and 2 rely on ShowGoogleChromeSizes adding cache, application cache and
         ' media cache in that order. Reordering those adds without changing these indexes cleans
         ' the wrong folder. With an empty list, GetItemChecked throws ArgumentOutOfRangeException.
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(0) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             ' There is no Try in this method, so a failure in any folder stops the later folders
             ' and the refresh, and reaches the caller.
@@ -637,7 +637,7 @@ Module CacheCleaner
 
         End If
 
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(1) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(1) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChrome_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
@@ -649,7 +649,7 @@ Module CacheCleaner
 
         End If
 
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(2) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(2) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChrome_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
@@ -675,13 +675,13 @@ Module CacheCleaner
         Dim GoogleChromeCanary_OptimizationValues As New optimization.GoogleChromeCanaryClass
         GoogleChromeCanary_OptimizationValues = Optimizer.GoogleChromeCanaryOptimization
 
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChromeCanary_OptimizationValues.Version)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderText & ": " & GoogleChromeCanary_OptimizationValues.LocalProfileFolder)
-        My.Forms.mainform.OptimizerInfoListBox.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & GoogleChromeCanary_OptimizationValues.LocalProfileFolderSize)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChromeCanary_OptimizationValues.Version)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderText & ": " & GoogleChromeCanary_OptimizationValues.LocalProfileFolder)
+        My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.LocalProfileFolderSizeText & ": " & GoogleChromeCanary_OptimizationValues.LocalProfileFolderSize)
 
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.ze() & GoogleChromeCanary_OptimizationValues.CacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.zr() & GoogleChromeCanary_OptimizationValues.ApplicationCacheFolderSize, True)
-        My.Forms.mainform.OptimizerCheckedListBox.Items.Add(UiText.zs() & GoogleChromeCanary_OptimizationValues.MediaCacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.ze() & GoogleChromeCanary_OptimizationValues.CacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.zr() & GoogleChromeCanary_OptimizationValues.ApplicationCacheFolderSize, True)
+        My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.Items.Add(UiText.zs() & GoogleChromeCanary_OptimizationValues.MediaCacheFolderSize, True)
     End Sub
 
     ''' <summary>
@@ -694,7 +694,7 @@ Module CacheCleaner
 
         ' Positions 0, 1 and 2 rely on ShowGoogleChromeCanarySizes adding cache, application cache
         ' and media cache in that order. The two methods must be changed together.
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(0) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
@@ -706,7 +706,7 @@ Module CacheCleaner
 
         End If
 
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(1) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(1) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
@@ -718,7 +718,7 @@ Module CacheCleaner
 
         End If
 
-        If My.Forms.mainform.OptimizerCheckedListBox.GetItemChecked(2) Then
+        If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(2) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
                 My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)

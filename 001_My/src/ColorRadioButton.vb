@@ -68,10 +68,24 @@ Public NotInheritable Class ColorRadioButton
     Private radialGradientBrush As PathGradientBrush
     Private outerBorderPen As Pen
 
+    ''' <summary>
+    ''' Places the 12-pixel circle over the radio glyph at the left, vertically centred, with a
+    ''' white highlight inside it.
+    ''' </summary>
+    Private Sub SetCircle()
+        rectangleOuter = New Rectangle(0, (Height - 12) \ 2, 12, 12)
+        rectangleInner = Rectangle.Inflate(rectangleOuter, -3, -3)
+        Dim path As New GraphicsPath()
+        path.AddEllipse(rectangleInner)
+        radialGradientBrush = New PathGradientBrush(path) With {.CenterColor = Color.White, .SurroundColors = New Color() {Color.Transparent}}
+        outerBorderPen = New Pen(Color.DimGray)
+    End Sub
+
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         ' The base control paints first, and the circle is drawn over it. The border is drawn last
         ' so it stays on top of both fills.
         MyBase.OnPaint(e)
+        SetCircle()
         Dim canvas As Graphics = e.Graphics
         canvas.SmoothingMode = SmoothingMode.AntiAlias
         If Checked Then

@@ -9,13 +9,13 @@ Module MenuTextLocalizer
 
         My.Forms.LanguageForm.Text = LocalizedText.MenuLanguageText
 
-        My.Forms.LanguageForm.LanguageLabel.Text = LocalizedText.MenuLanguageText & ":"
+        My.Forms.LanguageForm.lblLingua.Text = LocalizedText.MenuLanguageText & ":"
 
-        My.Forms.LanguageForm.ApplyButton.Text = LocalizedText.UiText30
+        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.UiText30
 
         ' This selects the entry whose value equals the current language's display name, so the
         ' list must hold that exact string.
-        My.Forms.LanguageForm.LanguageComboBox.SelectedItem = LocalizedText.LanguageDisplayName
+        My.Forms.LanguageForm.combo_scelta_lingua.SelectedItem = LocalizedText.LanguageDisplayName
 
         My.Forms.MainForm.OptionsMenuItem.Text = LocalizedText.MenuOptionsText
 
@@ -71,13 +71,13 @@ Module MenuTextLocalizer
         My.Forms.UpdateForm.Label3.Text = LocalizedText.UiText34
 
 
-        My.Forms.InfoForm.Text = LocalizedText.UiText10 & _
+        My.Forms.AboutForm.Text = LocalizedText.UiText10 & _
         UiText.TitleSeparator() & ProgramInfo.ProductVersion
 
-        My.Forms.InfoForm.VersionLabel.Text = _
+        My.Forms.AboutForm.VersionLabel.Text = _
         UiText.VersionPrefix() & ProgramInfo.ProductName
 
-        My.Forms.InfoForm.DescriptionLabel.Text = _
+        My.Forms.AboutForm.FooterLabel.Text = _
         LocalizedText.UiText19 & ":"
 
 
@@ -85,22 +85,22 @@ Module MenuTextLocalizer
         ' title set at the top of this method.
         My.Forms.LanguageForm.Text = LocalizedText.MenuLanguageText & " - " & ProgramInfo.ProductVersion
 
-        My.Forms.LanguageForm.LanguageLabel.Text = LocalizedText.MenuLanguageText & ":"
+        My.Forms.LanguageForm.lblLingua.Text = LocalizedText.MenuLanguageText & ":"
 
-        My.Forms.LanguageForm.ApplyButton.Text = LocalizedText.UiText30
+        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.UiText30
 
-        My.Forms.LanguageForm.LanguageComboBox.SelectedItem = LocalizedText.LanguageDisplayName
+        My.Forms.LanguageForm.combo_scelta_lingua.SelectedItem = LocalizedText.LanguageDisplayName
 
-        My.Forms.LanguageForm.Label1.Text = LocalizedText.UiText11 & " " & _
+        My.Forms.LanguageForm.label_lingua.Text = LocalizedText.UiText11 & " " & _
         LocalizedText.UiText15
 
-        My.Forms.LanguageForm.Label2.Text = LocalizedText.UiText12 & " " & _
+        My.Forms.LanguageForm.label_tradotto.Text = LocalizedText.UiText12 & " " & _
         LocalizedText.UiText16
 
-        My.Forms.LanguageForm.Label3.Text = LocalizedText.UiText13 & " " & _
+        My.Forms.LanguageForm.label_versione.Text = LocalizedText.UiText13 & " " & _
         LocalizedText.UiText17
 
-        My.Forms.LanguageForm.Label4.Text = LocalizedText.UiText14 & " " & _
+        My.Forms.LanguageForm.label_sitoweb.Text = LocalizedText.UiText14 & " " & _
         LocalizedText.UiText18
 
         ' The "..." is fixed and is not taken from the language texts.
@@ -112,34 +112,34 @@ Module MenuTextLocalizer
 
         ' UiText35 is also the backup menu item's text, so the menu caption and this title stay in
         ' step.
-        My.Forms.BackupForm.Text = LocalizedText.UiText35 & " - " & ProgramInfo.ProductVersion
+        My.Forms.ModuleCreatorForm.Text = LocalizedText.UiText35 & " - " & ProgramInfo.ProductVersion
 
-        My.Forms.BackupForm.Label1.Text = LocalizedText.UiText36
+        My.Forms.ModuleCreatorForm.lblInserisciDati.Text = LocalizedText.UiText36
 
-        My.Forms.BackupForm.Label2.Text = LocalizedText.UiText37
+        My.Forms.ModuleCreatorForm.lbl_software_name.Text = LocalizedText.UiText37
 
-        My.Forms.BackupForm.Label3.Text = LocalizedText.UiText38
+        My.Forms.ModuleCreatorForm.lbl_nome_file.Text = LocalizedText.UiText38
 
-        My.Forms.BackupForm.Label4.Text = LocalizedText.UiText39
+        My.Forms.ModuleCreatorForm.lbl_folder.Text = LocalizedText.UiText39
 
         ' Label5 and Label6 both take UiText43, so changing that text changes both labels.
-        My.Forms.BackupForm.Label5.Text = LocalizedText.UiText43
+        My.Forms.ModuleCreatorForm.btn_sfoglia_nome.Text = LocalizedText.UiText43
 
-        My.Forms.BackupForm.Label6.Text = LocalizedText.UiText43
+        My.Forms.ModuleCreatorForm.btn_sfoglia_folder.Text = LocalizedText.UiText43
 
-        My.Forms.BackupForm.Label7.Text = LocalizedText.UiText40
+        My.Forms.ModuleCreatorForm.lblInformazioniAutore.Text = LocalizedText.UiText40
 
-        My.Forms.BackupForm.Label8.Text = LocalizedText.UiText41
+        My.Forms.ModuleCreatorForm.lbl_autore.Text = LocalizedText.UiText41
 
-        My.Forms.BackupForm.WebsiteLabel.Text = LocalizedText.MenuWebsiteText & ":"
+        My.Forms.ModuleCreatorForm.lbl_sitoweb.Text = LocalizedText.MenuWebsiteText & ":"
 
-        My.Forms.BackupForm.Label9.Text = LocalizedText.UiText42
+        My.Forms.ModuleCreatorForm.lbl_Versione.Text = LocalizedText.UiText42
 
-        My.Forms.BackupForm.Label10.Text = LocalizedText.UiText44
+        My.Forms.ModuleCreatorForm.btn_crea_modulo.Text = LocalizedText.UiText44
 
-        My.Forms.BackupForm.Label11.Text = LocalizedText.UiText47
+        My.Forms.ModuleCreatorForm.btnAiuto.Text = LocalizedText.UiText47
 
-        My.Forms.BackupForm.Label12.Text = LocalizedText.UiText51
+        My.Forms.ModuleCreatorForm.btn_Annulla.Text = LocalizedText.UiText51
 
 
         ' UiText49 also names the report menu item. The report labels below share texts in pairs
@@ -164,32 +164,32 @@ Module MenuTextLocalizer
 
         My.Forms.ReportSection.Label9.Text = LocalizedText.UiText56
 
-        My.Forms.OptimizeForm.IntroLabel.Text = LocalizedText.IntroText
+        My.Forms.SoftwareOptimizerForm.lblSelezionaSoftware.Text = LocalizedText.IntroText
 
-        My.Forms.OptimizeForm.SoftwareInfoLabel.Text = LocalizedText.SoftwareInfoText & ":"
+        My.Forms.SoftwareOptimizerForm.lblInformazioniSoftware.Text = LocalizedText.SoftwareInfoText & ":"
 
-        My.Forms.OptimizeForm.OptimizationsLabel.Text = LocalizedText.OptimizationsText & ":"
+        My.Forms.SoftwareOptimizerForm.lblOttimizzazioni.Text = LocalizedText.OptimizationsText & ":"
 
-        My.Forms.OptimizeForm.ScanButton.Text = LocalizedText.ScanText
+        My.Forms.SoftwareOptimizerForm.btnScansiona.Text = LocalizedText.ScanText
 
-        My.Forms.OptimizeForm.OptimizeButton.Text = LocalizedText.OptimizeText
+        My.Forms.SoftwareOptimizerForm.btn_Ottimizza.Text = LocalizedText.OptimizeText
 
         ' The optimize and migration windows put the version first in their titles, while the
         ' other windows put it last.
-        My.Forms.OptimizeForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.OptimizeText
+        My.Forms.SoftwareOptimizerForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.OptimizeText
 
 
         My.Forms.MigrationForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.UiText08
 
-        My.Forms.MigrationForm.SourceLabel.Text = LocalizedText.SourceSoftwareText & ":"
+        My.Forms.MigrationForm.lblMigrazioneOrigine.Text = LocalizedText.SourceSoftwareText & ":"
 
-        My.Forms.MigrationForm.SourceFileLabel.Text = LocalizedText.FileText & ":"
+        My.Forms.MigrationForm.lblMigrazioneOrigineFile.Text = LocalizedText.FileText & ":"
 
-        My.Forms.MigrationForm.DestinationLabel.Text = LocalizedText.DestinationSoftwareText & ":"
+        My.Forms.MigrationForm.lblMigrazioneDestinazione.Text = LocalizedText.DestinationSoftwareText & ":"
 
-        My.Forms.MigrationForm.DestinationFileLabel.Text = LocalizedText.FileText & ":"
+        My.Forms.MigrationForm.lblMigrazioneDestinazioneFile.Text = LocalizedText.FileText & ":"
 
-        My.Forms.MigrationForm.StartButton.Text = LocalizedText.UiText04
+        My.Forms.MigrationForm.btnAvvia.Text = LocalizedText.UiText04
 
     End Sub
 

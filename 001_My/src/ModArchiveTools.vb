@@ -10,6 +10,11 @@ Module ModArchiveTools
     Private FolderToExtract As String
     Private asyncWorkerStartCompressFolder As BackgroundWorker
     Private asyncWorkerStartExtractFolder As BackgroundWorker
+
+    Sub New()
+        asyncWorkerStartCompressFolder = ZipBackup.CreateWorker(AddressOf asyncWorkerStartCompressFolder_DoWork, AddressOf asyncWorkerStartCompressFolder_ProgressChanged, AddressOf asyncWorkerStartCompressFolder_RunWorkerCompleted)
+        asyncWorkerStartExtractFolder = ZipBackup.CreateWorker(AddressOf asyncWorkerStartExtractFolder_DoWork, AddressOf asyncWorkerStartExtractFolder_ProgressChanged, AddressOf asyncWorkerStartExtractFolder_RunWorkerCompleted)
+    End Sub
 #Region "Compress"
     Private Sub asyncWorkerStartCompressFolder_DoWork(ByVal sender As Object,
         ByVal e As DoWorkEventArgs)
@@ -50,13 +55,13 @@ Module ModArchiveTools
         ' The ranges are exclusive at the low end, so a report of 10 changes nothing. During
         ' compress, 30 gives Footer, 70 gives Watermark and 100 gives Placeholder.
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Footer
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
     End Sub
 
@@ -67,12 +72,12 @@ Module ModArchiveTools
     Private Sub asyncWorkerStartCompressFolder_RunWorkerCompleted(ByVal sender As Object,
         ByVal e As RunWorkerCompletedEventArgs)
         If e.Cancelled Then
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         End If
     End Sub
 
@@ -184,24 +189,24 @@ Module ModArchiveTools
         ' During extract, 20 gives Thumbnail, 40 gives Footer, 60 gives Watermark and 100 gives
         ' Placeholder.
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Footer
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            MainForms.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
     End Sub
 
     Private Sub asyncWorkerStartExtractFolder_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         If e.Cancelled Then
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            MainForms.DisableProgressbar()
+            MainForm.DisableProgressbar()
         End If
     End Sub
 #End Region
@@ -220,7 +225,7 @@ Module ModArchiveTools
             If modFiles.Count > 0 Then
                 For index = 0 To modFiles.Count - 1
                     ini = New IniTools.IniFile()
-                    MainForms.ModList.Items.Add(ini.ReadIniString(modFiles(index).ToString(), UiText.IniSection, UiText.IniNameKey, "", False).ToString())
+                    MainForm.ModList.Items.Add(ini.ReadIniString(modFiles(index).ToString(), UiText.IniSection, UiText.IniNameKey, "", False).ToString())
                 Next
             End If
         Catch ex As Exception
@@ -280,28 +285,28 @@ Module ModArchiveTools
 
         If My.Computer.FileSystem.DirectoryExists(targetFolder) Then
             ' If both options are checked, backup wins.
-            If MainForms.ProfilesBackupFile.Checked Then
+            If MainForm.ProfilesBackupFile.Checked Then
                 Try
                     ' The software name is offered as the default archive name.
-                    MainForms.SaveFileDialog1.FileName = fileName
+                    MainForm.SaveFileDialog1.FileName = fileName
                     ' If the worker is still busy, the chosen file is dropped without a message.
-                    If MainForms.SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartCompressFolder.IsBusy Then
-                        MainForms.StartButton.Enabled = False
+                    If MainForm.SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartCompressFolder.IsBusy Then
+                        MainForm.StartButton.Enabled = False
                         ' Both workers read these shared module fields, so they must be set before
                         ' RunWorkerAsync.
                         FolderToExtract = targetFolder
-                        saveTo = MainForms.SaveFileDialog1.FileName
+                        saveTo = MainForm.SaveFileDialog1.FileName
                         asyncWorkerStartCompressFolder.RunWorkerAsync()
                     End If
                 Catch ex As Exception
                     Console.Error.WriteLine(UiText.ErrorFormat, ex.ToString())
                 End Try
-            ElseIf MainForms.ModuleInfoBackupfile.Checked Then
+            ElseIf MainForm.ModuleInfoBackupfile.Checked Then
                 Try
-                    If MainForms.ModuleinfoOpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartExtractFolder.IsBusy Then
-                        MainForms.StartButton.Enabled = False
+                    If MainForm.ModuleinfoOpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartExtractFolder.IsBusy Then
+                        MainForm.StartButton.Enabled = False
                         FolderToExtract = targetFolder
-                        saveTo = MainForms.ModuleinfoOpenFileDialog1.FileName
+                        saveTo = MainForm.ModuleinfoOpenFileDialog1.FileName
                         asyncWorkerStartExtractFolder.RunWorkerAsync()
                     End If
                 Catch ex As Exception

@@ -56,7 +56,7 @@ Public Class ModuleCreatorForm
     End Sub
 
     Private Sub btnAiuto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAiuto.Click
-        moduleManagerWindow.Show()
+        MainWindow.Show()
     End Sub
 
     Private Sub btn_Annulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Annulla.Click

@@ -1,4 +1,22 @@
 Partial Public NotInheritable Class OwnerDrawTabControl
+
+    ''' <summary>
+    ''' Draws its own tabs with 4 pixels of padding and a 16 by 16 close indicator on each, placed
+    ''' at the tab's right edge.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        _padding = 4
+        _indicatorWidth = 16
+        _indicatorHeight = 16
+        _indicatorOffset = New Point(_indicatorWidth + _padding, _padding)
+        DrawMode = TabDrawMode.OwnerDrawFixed
+        SizeMode = TabSizeMode.Fixed
+        CreateIndicatorImages()
+        AddHandler DrawItem, AddressOf DrawTabItem
+    End Sub
 #Region "Colores"
     Private _unselectedTabColor As Color
     Private _selectedTabColor As Color

@@ -18,6 +18,11 @@ Module ProfileBackup
     Private _BWBackupOperaProfile As BackgroundWorker
     Private _BWRestoreOperaProfile As BackgroundWorker
 
+    Sub New()
+        _BWBackupOperaProfile = ZipBackup.CreateWorker(AddressOf workerBackupBrowser_DoWork, AddressOf workerBackupBrowser_ProgressChanged, AddressOf workerBackupBrowser_RunWorkerCompleted)
+        _BWRestoreOperaProfile = ZipBackup.CreateWorker(AddressOf workerRestoreBrowser_DoWork, AddressOf workerRestoreBrowser_ProgressChanged, AddressOf workerRestoreBrowser_RunWorkerCompleted)
+    End Sub
+
     'backup bw
 
     Private Sub workerBackupBrowser_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
@@ -101,16 +106,16 @@ Module ProfileBackup
         ' Values of 10 or less leave the image unchanged. Backup reports 15 (Thumbnail), then 30
         ' and 50 (Footer), then 80 and 100 (Placeholder), so it never shows Watermark.
         If (e.ProgressPercentage > 10 And e.ProgressPercentage < 26) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
 
         ElseIf (e.ProgressPercentage > 25 And e.ProgressPercentage < 51) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Footer
 
         ElseIf (e.ProgressPercentage > 50 And e.ProgressPercentage < 76) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
 
         ElseIf (e.ProgressPercentage > 75) And (e.ProgressPercentage < 101) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
 
     End Sub
@@ -120,12 +125,12 @@ Module ProfileBackup
         ' Every outcome re-enables the button. Only a run that ends without cancel or error shows
         ' the info message, and an error is not shown to the user here.
         If e.Cancelled = True Then
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         End If
 
     End Sub
@@ -246,38 +251,46 @@ Module ProfileBackup
         ' Restore reports 10 first, which is below every range and leaves the image unchanged. It
         ' then reports 30 and 45 (Footer), 60 (Watermark) and 100 (Placeholder).
         If (e.ProgressPercentage > 10 And e.ProgressPercentage < 26) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
 
         ElseIf (e.ProgressPercentage > 25 And e.ProgressPercentage < 51) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Footer
 
         ElseIf (e.ProgressPercentage > 50 And e.ProgressPercentage < 76) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
 
         ElseIf (e.ProgressPercentage > 75) And (e.ProgressPercentage < 101) Then
-            Form1.PictureBox_Progress.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
     End Sub
 
     Private Sub workerRestoreBrowser_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
         If e.Cancelled = True Then
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            Form1.EnableButtonEmail()
+            MainForm.DisableProgressbar()
         End If
 
     End Sub
     'browser end restore
 
     Public Sub PopulateProfileList()
-        Form1.ComboBox_SelectedProfile.Items.Add(UiText.OperaProfileName)
+        MainForm.ModList.Items.Add(UiText.OperaProfileName)
     End Sub
 
     Public Sub StartSelectedOperation()
+
+        ' Opera keeps its browser profile in the roaming AppData folder and its mail in the local
+        ' one; an installation that carries its own profile keeps both in the program folder.
+        _profileName = UiText.OperaProfileName
+        _operaSharedProfilePathInstall = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86) & "\Opera\profile"
+        _operaProfilePathInstall = _operaSharedProfilePathInstall & "\mail"
+        _operaSharedProfilePathTemp = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Opera Software"
+        _operaProfilePathTemp = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Opera Software"
 
         ' Each profile path falls back to the temp location when the installed folder does not
         ' exist. The existence check below uses the result.
@@ -313,24 +326,24 @@ Module ProfileBackup
         If My.Computer.FileSystem.DirectoryExists(_operaSharedProfilePath) Then
 
             'Check if File+ is selected
-            If Form1.menuitem_FileDotDot.Checked Then
+            If MainForm.ProfilesBackupFile.Checked Then
                 ' Backup runs when the File menu item is checked and restore when the Appdata one
                 ' is. With neither checked, nothing happens.
                 Try
                     'If yes: browse to find out the backup destination
-                    Form1.SaveFileDialog_BackupEmail.FileName = _profileName
-                    If Form1.SaveFileDialog_BackupEmail.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    MainForm.SaveFileDialog1.FileName = _profileName
+                    If MainForm.SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
                         ' If the worker is still busy, confirming the dialog starts nothing.
                         If _BWBackupOperaProfile.IsBusy <> True Then
 
                             ' change controls
-                            Form1.ButtonCancel.Enabled = False
+                            MainForm.StartButton.Enabled = False
 
                             ' start the asynchronous operation
                             _selectedPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\"
 
-                            _selectedFile = Form1.SaveFileDialog_BackupEmail.FileName
+                            _selectedFile = MainForm.SaveFileDialog1.FileName
 
                             _BWBackupOperaProfile.RunWorkerAsync()
 
@@ -344,7 +357,7 @@ Module ProfileBackup
                     Else
                         ' Cancelling the dialog re-enables the button here, because no worker will
                         ' do it.
-                        Form1.EnableButtonEmail()
+                        MainForm.DisableProgressbar()
 
                     End If
                 Catch ex As Exception
@@ -352,22 +365,22 @@ Module ProfileBackup
 
                 End Try
 
-            ElseIf Form1.menuitem_AppdataDotDot.Checked Then
+            ElseIf MainForm.ModuleInfoBackupfile.Checked Then
                 'If not, check if Appdata+ is selected
 
                 Try
 
-                    If Form1.OpenFileDialog_RestoreEmail.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    If MainForm.ModuleinfoOpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         If _BWRestoreOperaProfile.IsBusy <> True Then
-                            Form1.ButtonCancel.Enabled = False
+                            MainForm.StartButton.Enabled = False
                             _selectedPath = _operaSharedProfilePathInstall
-                            _selectedFile = Form1.OpenFileDialog_RestoreEmail.FileName
+                            _selectedFile = MainForm.ModuleinfoOpenFileDialog1.FileName
 
                             _BWRestoreOperaProfile.RunWorkerAsync()
 
                         End If
                     Else
-                        Form1.EnableButtonEmail()
+                        MainForm.DisableProgressbar()
 
                     End If
                 Catch ex As Exception

@@ -15,6 +15,20 @@ Module ZipBackup
     Private extraWorker As System.ComponentModel.BackgroundWorker
     Private backupName As String
 
+    Sub New()
+        backupWorker = ZipBackup.CreateWorker(AddressOf BackupWorker_DoWork, AddressOf BackupWorker_ProgressChanged, AddressOf BackupWorker_RunWorkerCompleted)
+        restoreWorker = ZipBackup.CreateWorker(AddressOf RestoreWorker_DoWork, AddressOf RestoreWorker_ProgressChanged, AddressOf RestoreWorker_RunWorkerCompleted)
+    End Sub
+
+    ' Makes a worker that reports progress, hooked to its three handlers.
+    Friend Function CreateWorker(doWork As System.ComponentModel.DoWorkEventHandler, progress As System.ComponentModel.ProgressChangedEventHandler, completed As System.ComponentModel.RunWorkerCompletedEventHandler) As System.ComponentModel.BackgroundWorker
+        Dim worker As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        AddHandler worker.DoWork, doWork
+        AddHandler worker.ProgressChanged, progress
+        AddHandler worker.RunWorkerCompleted, completed
+        Return worker
+    End Function
+
     'ZipBackup Functions
     'The ZipBackup Routine
     Private Sub BackupWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
@@ -55,13 +69,13 @@ Module ZipBackup
     ''' </summary>
     Private Sub BackupWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Thumbnail
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Footer
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Footer
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Watermark
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Watermark
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Placeholder
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
     End Sub
     ''' <summary>
@@ -69,12 +83,12 @@ Module ZipBackup
     ''' </summary>
     Private Sub BackupWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If e.Cancelled Then
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         End If
     End Sub
 
@@ -146,30 +160,30 @@ Module ZipBackup
     End Sub
     Private Sub RestoreWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Thumbnail
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Footer
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Footer
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Watermark
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Watermark
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            My.Forms.bn.__n19581e27de7ced00ff1ce50b.Image = LocalizedResources.Placeholder
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
         End If
     End Sub
     Private Sub RestoreWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If e.Cancelled Then
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
-            My.Forms.bn.ik()
+            My.Forms.MainForm.DisableProgressbar()
         End If
     End Sub
 
 #End Region
 
     Public Sub AddBackupItem(item As String)
-        My.Forms.bn.__n4e07408562bedb8b60ce05c1.Items.Add(item)
+        My.Forms.MainForm.ModList.Items.Add(item)
     End Sub
     ''' <summary>
     ''' Refuses while a process with the given name is running, and requires the folder to exist.
@@ -186,43 +200,43 @@ Module ZipBackup
             If UCase(processes(index).ProcessName) = UCase(processName) Then
                 Dim parts As String() = New String() {LocalizedText.UiText22, " ", backupName, " ", LocalizedText.UiText23}
                 Dim answer As DialogResult = MessageBox.Show(String.Concat(parts))
-                My.Forms.bn.ik()
+                My.Forms.MainForm.DisableProgressbar()
                 Exit Sub
             Else
                 Continue For
             End If
         Next
         If My.Computer.FileSystem.DirectoryExists(targetFolder) Then
-            If My.Forms.bn.__nef2d127de37b942baad06145.Checked Then
+            If My.Forms.MainForm.ProfilesBackupFile.Checked Then
                 Try
-                    My.Forms.bn.__nbbf3f11cb5b43e700273a78d.FileName = backupName
-                    If My.Forms.bn.__nbbf3f11cb5b43e700273a78d.ShowDialog = DialogResult.OK Then
+                    My.Forms.MainForm.SaveFileDialog1.FileName = backupName
+                    If My.Forms.MainForm.SaveFileDialog1.ShowDialog = DialogResult.OK Then
                         ' If the worker is already busy, the request is dropped without notice.
                         If backupWorker.IsBusy <> True Then
-                            My.Forms.bn.__ne7f6c011776e8db7cd330b54.Enabled = False
+                            My.Forms.MainForm.StartButton.Enabled = False
                             folderPath = targetFolder
-                            backupFilePath = My.Forms.bn.__nbbf3f11cb5b43e700273a78d.FileName
+                            backupFilePath = My.Forms.MainForm.SaveFileDialog1.FileName
                             backupWorker.RunWorkerAsync()
                         End If
                     Else
-                        My.Forms.bn.ik()
+                        My.Forms.MainForm.DisableProgressbar()
                         Exit Sub
                     End If
                 Catch exception As Exception
                     ' if the file cannot be created.
                     Console.Error.WriteLine("exception: {0}", exception.ToString())
                 End Try
-            ElseIf My.Forms.bn.__n4b227777d4dd1fc61c6f884f.Checked Then
+            ElseIf My.Forms.MainForm.ModuleInfoBackupfile.Checked Then
                 Try
-                    If My.Forms.bn.__n3973e022e93220f9212c18d0.ShowDialog = DialogResult.OK Then
+                    If My.Forms.MainForm.ModuleinfoOpenFileDialog1.ShowDialog = DialogResult.OK Then
                         If restoreWorker.IsBusy <> True Then
-                            My.Forms.bn.__ne7f6c011776e8db7cd330b54.Enabled = False
+                            My.Forms.MainForm.StartButton.Enabled = False
                             folderPath = targetFolder
-                            backupFilePath = My.Forms.bn.__n3973e022e93220f9212c18d0.FileName
+                            backupFilePath = My.Forms.MainForm.ModuleinfoOpenFileDialog1.FileName
                             restoreWorker.RunWorkerAsync()
                         End If
                     Else
-                        My.Forms.bn.ik()
+                        My.Forms.MainForm.DisableProgressbar()
                         Exit Sub
                     End If
                 Catch exception As Exception

@@ -31,13 +31,13 @@ Module UpdateDownloader
         Dim totalbytes As Double = Double.Parse(e.TotalBytesToReceive.ToString)
         Dim percentage As Double = bytesin / totalbytes * 100
 
-        My.Forms.bl.UpdateProgressBar.Value = Integer.Parse(Math.Truncate(percentage).ToString)
+        My.Forms.UpdateForm.UpdateProgressBar.Value = Integer.Parse(Math.Truncate(percentage).ToString)
     End Sub
 
     Private Sub OnDownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
         Dim s As String = LocalizedText.DownloadCompleteMessage
         Dim s1 As String = LocalizedText.DownloadCompleteCaption
-        Dim buttons As Integer = MessageBoxButtons.OKCancel
+        Dim buttons As MessageBoxButtons = MessageBoxButtons.OKCancel
         Dim result As Integer
 
         Dim updatefile As String
@@ -65,7 +65,7 @@ Module UpdateDownloader
             MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        My.Forms.bl.UpdateProgressBar.Value = 10
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 10
 
         Dim connected As Boolean = My.Computer.Network.Ping(UiText.ajz())
 
@@ -77,15 +77,15 @@ Module UpdateDownloader
             Exit Sub
         End If
 
-        My.Forms.bl.UpdateProgressBar.Value = 20
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 20
 
         My.Computer.FileSystem.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + UiText.ajy())
-        My.Forms.bl.UpdateProgressBar.Value = 30
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 30
 
         If My.Computer.FileSystem.FileExists(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + UiText.aka()) = True Then
             My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + UiText.aka())
         End If
-        My.Forms.bl.UpdateProgressBar.Value = 40
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 40
 
 
         Try
@@ -93,7 +93,7 @@ Module UpdateDownloader
         Catch ex As Exception
             MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        My.Forms.bl.UpdateProgressBar.Value = 60
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 60
 
         Dim words As String
         Dim line As String
@@ -110,19 +110,19 @@ Module UpdateDownloader
             words = line
             reader.Close()
 
-            My.Forms.bl.LatestVersionLabel.Text = words
+            My.Forms.UpdateForm.LatestVersionLabel.Text = words
 
         End If
 
-        My.Forms.bl.UpdateProgressBar.Value = 80
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 80
 
-        If My.Forms.bl.LatestVersionLabel.Text > My.Forms.bl.CurrentVersionLabel.Text Then
+        If My.Forms.UpdateForm.LatestVersionLabel.Text > My.Forms.UpdateForm.CurrentVersionLabel.Text Then
 
-            My.Forms.bl.UpdateButton.Visible = True
+            My.Forms.UpdateForm.UpdateButton.Visible = True
 
         End If
 
-        My.Forms.bl.UpdateProgressBar.Value = 100
+        My.Forms.UpdateForm.UpdateProgressBar.Value = 100
     End Sub
 
 End Module

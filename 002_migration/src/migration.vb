@@ -235,6 +235,11 @@ Public Class migration
                 comm = zipFile.ZipFileComment.ToString
             Catch ex As Exception
                 comm = "HBR_ERROR"
+            Finally
+                If zipFile IsNot Nothing Then
+                    zipFile.IsStreamOwner = True
+                    zipFile.Close()
+                End If
             End Try
 
             Return comm
