@@ -129,3 +129,50 @@ Friend Module Ui
         Return folder
     End Function
 End Module
+
+''' <summary>Files and zips the tests make.</summary>
+Friend Module Made
+    ''' <summary>Writes each "relative path=content" pair under the folder.</summary>
+    Public Sub Files(folder As String, ParamArray pairs As String())
+        For Each pair In pairs
+            Dim parts As String() = pair.Split(New Char() {"="c}, 2)
+            Dim target As String = Path.Combine(folder, parts(0).Replace("\", "/"))
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.WriteAllText(target, parts(1))
+        Next
+    End Sub
+
+    ''' <summary>Writes a zip of the named entries ("name=content") with this archive comment.</summary>
+    Public Sub Zip(target As String, comment As String, ParamArray entries As String())
+        Using zip As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(target))
+            For Each pair In entries
+                Dim parts As String() = pair.Split(New Char() {"="c}, 2)
+                zip.PutNextEntry(New ICSharpCode.SharpZipLib.Zip.ZipEntry(parts(0)))
+                Dim data As Byte() = Text.Encoding.UTF8.GetBytes(parts(1))
+                zip.Write(data, 0, data.Length)
+                zip.CloseEntry()
+            Next
+            If comment IsNot Nothing Then zip.SetComment(comment)
+        End Using
+    End Sub
+
+    ''' <summary>The entry names of a zip, sorted, and its comment.</summary>
+    Public Function ZipContent(source As String) As String
+        Using zip As New ICSharpCode.SharpZipLib.Zip.ZipFile(source)
+            Dim names As List(Of String) = zip.Cast(Of ICSharpCode.SharpZipLib.Zip.ZipEntry)().Where(Function(e) e.IsFile).Select(Function(e) e.Name).OrderBy(Function(n) n, StringComparer.Ordinal).ToList()
+            Return String.Join(",", names) & " #" & zip.ZipFileComment
+        End Using
+    End Function
+
+    Public ReadOnly Property AppData As String
+        Get
+            Return Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        End Get
+    End Property
+
+    Public ReadOnly Property LocalAppData As String
+        Get
+            Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        End Get
+    End Property
+End Module
