@@ -7,8 +7,9 @@ Public Class StartTests
     ''' </summary>
     <Fact>
     Public Sub StartShowsMainWindowAndMenusOpenTheirWindows()
-        Dim modFile As String = Path.Combine(My.Application.Info.DirectoryPath, "mod", "startmodule.mdl")
+        Dim modFile As String = Path.Combine(AppContext.BaseDirectory, "mod", "startmodule.mdl")
         File.WriteAllText(modFile, "[Module Info]" & vbCrLf & "Software=Start Module" & vbCrLf)
+        Dim earlier As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
         Dim app As New Thread(Sub() GetType(MainForm).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
         app.SetApartmentState(ApartmentState.STA)
         app.Start()
@@ -17,7 +18,7 @@ Public Class StartTests
             Dim limit As Date = Now.AddSeconds(30)
             Do While Now < limit
                 Thread.Sleep(100)
-                main = Application.OpenForms.OfType(Of MainForm)().FirstOrDefault(Function(f) f.IsHandleCreated)
+                main = Application.OpenForms.OfType(Of MainForm)().FirstOrDefault(Function(f) f.IsHandleCreated AndAlso Not earlier.Contains(f))
                 If main IsNot Nothing AndAlso CBool(main.Invoke(Function() main.StartButton.Text <> "")) Then Exit Do
             Loop
             Dim opened As New List(Of String)
@@ -31,7 +32,6 @@ Public Class StartTests
                     Assert.Equal("Start", main.StartButton.Text)
                     Assert.Equal("Options", main.OptionsMenuItem.Text)
                     For Each item In {main.OptionsMenuItem, main.LanguageMenuItem, main.BackupMenuItem, main.OtherMenuItem, main.MigrationMenuItem, main.ReportMenuItem, main.UpdateMenuItem, main.InfoMenuItem}
-                        Dim before As Integer = Application.OpenForms.Count
                         item.PerformClick()
                         Dim shown As Form = Application.OpenForms.Cast(Of Form).Last()
                         opened.Add(shown.GetType().Name & ":" & shown.Text)

@@ -17,6 +17,8 @@ Friend Module Ui
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 host = New Form()
+                                ' The program's own start ends with Application.Exit, which must not end this loop.
+                                AddHandler host.FormClosing, Sub(s, e) e.Cancel = True
                                 Dim handle As IntPtr = host.Handle
                                 Dim timer As New Windows.Forms.Timer With {.Interval = 100}
                                 AddHandler timer.Tick, AddressOf Answer
@@ -32,6 +34,8 @@ Friend Module Ui
 
     Private Sub Answer(sender As Object, e As EventArgs)
         SyncLock answers
+            ' A dialog shows the same form each time it opens.
+            handled.RemoveWhere(Function(h) Not h.Visible)
             If answers.Count = 0 Then Return
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
@@ -175,4 +179,32 @@ Friend Module Made
             Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
         End Get
     End Property
+End Module
+
+''' <summary>The main window on the test's window thread.</summary>
+Friend Module Main
+    ''' <summary>Opens a new main window, as the program does at start. Call it on the window thread.</summary>
+    Public Sub Open()
+        LocalizedText.LoadLanguage()
+        Global.My.MyProject.Forms.MainForm = Nothing
+        Global.My.MyProject.Forms.MainForm.Show()
+    End Sub
+
+    ''' <summary>Chooses a list entry and back up or restore, and presses Start. Call it on the window thread.</summary>
+    Public Sub Start(name As String, backup As Boolean)
+        Dim form As MainForm = Global.My.MyProject.Forms.MainForm
+        form.ModList.SelectedItem = name
+        Assert.Equal(name, form.ModList.Text)
+        If backup Then
+            form.ProfilesBackupFile.Checked = True
+        Else
+            form.ModuleInfoBackupfile.Checked = True
+        End If
+        form.StartButton.PerformClick()
+    End Sub
+
+    ''' <summary>Waits until the operation has ended and Start can be pressed again.</summary>
+    Public Sub WaitForEnd()
+        Ui.WaitFor(Function() Global.My.MyProject.Forms.MainForm.StartButton.Enabled)
+    End Sub
 End Module
