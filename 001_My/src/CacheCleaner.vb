@@ -1,3 +1,5 @@
+' Files are deleted through FileIO.FileSystem: under Mono, My.Computer.FileSystem.DeleteFile with UI
+' options removes a folder of that name instead of the file.
 Module CacheCleaner
     ''' <summary>
     ''' This single instance is shared by the whole module; every Show and Clean method reads its
@@ -121,7 +123,7 @@ Module CacheCleaner
                     ' failing file show a system error dialog, and cancelling that dialog throws
                     ' OperationCanceledException, which the Catch below swallows.
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(FirefoxOptimizationValues.CrashReportsFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(FirefoxOptimizationValues.CrashReportsFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -139,7 +141,7 @@ Module CacheCleaner
                     ' Only files matching UiText.zm() are deleted here, so the subfolders of the
                     ' bookmark backup folder remain.
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(FirefoxOptimizationValues.BookmarkbackupsFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -153,7 +155,7 @@ Module CacheCleaner
                     ' Only files are removed; the folder tree under MiniDumpsFolder stays in
                     ' place.
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(FirefoxOptimizationValues.MiniDumpsFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -165,7 +167,7 @@ Module CacheCleaner
                 If FirefoxOptimizationValues.CacheFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(FirefoxOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(FirefoxOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -182,7 +184,7 @@ Module CacheCleaner
 
                     ' Only files are removed; thumbnail subfolders stay in place.
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(FirefoxOptimizationValues.ThumbnailFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -255,7 +257,7 @@ Module CacheCleaner
                 If OperaOptimizationValues.CacheFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(OperaOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(OperaOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -272,7 +274,7 @@ Module CacheCleaner
                 If OperaOptimizationValues.MediaCacheFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(OperaOptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(OperaOptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -365,7 +367,7 @@ Module CacheCleaner
                 If PaleMoonOptimizationValues.BookmarkbackupsSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(PaleMoonOptimizationValues.BookmarkbackupsFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -377,7 +379,7 @@ Module CacheCleaner
                 If PaleMoonOptimizationValues.CacheFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(PaleMoonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(PaleMoonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -393,7 +395,7 @@ Module CacheCleaner
                 If PaleMoonOptimizationValues.ThumbnailFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(PaleMoonOptimizationValues.ThumbnailFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -464,7 +466,7 @@ Module CacheCleaner
                 If IceDragonOptimizationValues.BookmarkbackupsSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(IceDragonOptimizationValues.BookmarkbackupsFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -476,7 +478,7 @@ Module CacheCleaner
                 If IceDragonOptimizationValues.CacheFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(IceDragonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                     For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(IceDragonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -492,7 +494,7 @@ Module CacheCleaner
                 If IceDragonOptimizationValues.ThumbnailFolderSize <> UiText.zl() Then
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(IceDragonOptimizationValues.ThumbnailFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                        My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                     Next
 
                 End If
@@ -538,7 +540,7 @@ Module CacheCleaner
             ' There is no Try here, so an exception from any delete leaves the method before
             ' ShowDragonSizes runs and reaches the caller.
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(DragonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(DragonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -580,7 +582,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(MaxthonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(MaxthonOptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -628,7 +630,7 @@ Module CacheCleaner
             ' There is no Try in this method, so a failure in any folder stops the later folders
             ' and the refresh, and reaches the caller.
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChrome_OptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChrome_OptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -640,7 +642,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(1) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChrome_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChrome_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -652,7 +654,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(2) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChrome_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChrome_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -697,7 +699,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(0) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.CacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChromeCanary_OptimizationValues.CacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -709,7 +711,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(1) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChromeCanary_OptimizationValues.ApplicationCacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
@@ -721,7 +723,7 @@ Module CacheCleaner
         If My.Forms.SoftwareOptimizerForm.listSoftwareOptimization.GetItemChecked(2) Then
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(GoogleChromeCanary_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchAllSubDirectories, UiText.zm())
-                My.Computer.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                FileIO.FileSystem.DeleteFile(foundFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Next
 
             For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(GoogleChromeCanary_OptimizationValues.MediaCacheFolder, FileIO.SearchOption.SearchTopLevelOnly)
