@@ -9,6 +9,8 @@ Public Class StartTests
     Public Sub StartShowsMainWindowAndMenusOpenTheirWindows()
         Dim modFile As String = Path.Combine(AppContext.BaseDirectory, "mod", "startmodule.mdl")
         File.WriteAllText(modFile, "[Module Info]" & vbCrLf & "Software=Start Module" & vbCrLf)
+        ' Under Mono the first window thread receives every worker's progress: let it be the tests' one.
+        Ui.Get(Function() 0)
         Dim earlier As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
         Dim app As New Thread(Sub() GetType(MainForm).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
         app.SetApartmentState(ApartmentState.STA)

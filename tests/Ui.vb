@@ -73,7 +73,19 @@ Friend Module Ui
                                            End Sub))
         Dim limit As Date = Now.AddSeconds(60)
         Do While Not done.WaitOne(50) OrElse Pending() > 0
-            If Now > limit Then Throw New TimeoutException(Pending() & " dialog answers not used")
+            If Now > limit Then
+                Dim unused As Integer = Pending()
+                ' Closes what is still open, so that the next test starts clean.
+                SyncLock answers
+                    answers.Clear()
+                End SyncLock
+                host.Invoke(New MethodInvoker(Sub()
+                                                  For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList()
+                                                      f.DialogResult = DialogResult.Cancel
+                                                  Next
+                                              End Sub))
+                Throw New TimeoutException(unused & " dialog answers not used")
+            End If
         Loop
         If err IsNot Nothing Then Throw New TargetInvocationException(err)
     End Sub

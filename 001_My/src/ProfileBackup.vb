@@ -347,12 +347,6 @@ Module ProfileBackup
 
                             _BWBackupOperaProfile.RunWorkerAsync()
 
-                            'Delete the files created for backup
-
-                            My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
-
-                            My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
-
                         End If
                     Else
                         ' Cancelling the dialog re-enables the button here, because no worker will
