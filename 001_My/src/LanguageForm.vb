@@ -38,9 +38,9 @@ Partial Public NotInheritable Class LanguageForm
 
                 Dim lingua_attuale As String
 
-                ' Falls back to the Italian code when the language value is absent from the
-                ' registry.
-                lingua_attuale = My.Computer.Registry.GetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_italiano)
+                ' Falls back to English, as LocalizedText.LoadLanguage does, when the language value is absent
+                ' from the registry.
+                lingua_attuale = My.Computer.Registry.GetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_inglese)
 
                 For i = 0 To result.Count - 1
 
