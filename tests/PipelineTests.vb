@@ -17,6 +17,7 @@ Public Class PipelineTests
                    End Sub, Ui.PickFile(backup), Ui.Press("OK"))
             Main.WaitForEnd()
             Assert.Equal({Done}, Ui.Messages)
+            Assert.NotNull(Ui.Get(Function() Global.My.MyProject.Forms.MainForm.ProgressBar1.Image))
             Assert.Equal("Default/Bookmarks,Local State #Comodo Dragon", Made.ZipContent(backup))
 
             Directory.Delete(folder, True)
