@@ -185,7 +185,7 @@ Partial Class ModuleCreatorForm
         '
         'Save_NewModule
         '
-        Me.Save_NewModule.Filter = "Zalvara Publisher (*.hbr)|*.hbr"
+        Me.Save_NewModule.Filter = "Zalvara Publisher (*.mdl)|*.mdl"
         '
         'Search_Folder
         '
