@@ -7,7 +7,7 @@ Imports System.Threading
 ''' </summary>
 Friend Module Ui
     Private host As Form
-    Private ReadOnly answers As New Queue(Of Func(Of Form, Boolean))
+    Private ReadOnly answers As New Queue(Of Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
     ''' <summary>Texts of the message boxes answered since the last Run.</summary>
     Public ReadOnly Messages As New List(Of String)
@@ -51,7 +51,7 @@ Friend Module Ui
     ''' Runs the action on the window thread, then waits until every answer was used and the action
     ''' has returned. An exception of the action is thrown again here.
     ''' </summary>
-    Public Sub Run(action As Action, ParamArray given As Func(Of Form, Boolean)())
+    Public Sub Run(action As Action, ParamArray given As Action(Of Form)())
         Start()
         Messages.Clear()
         SyncLock answers
@@ -112,26 +112,24 @@ Friend Module Ui
     End Sub
 
     ''' <summary>Answers a message box with the button of this text, and keeps its message.</summary>
-    Public Function Press(button As String) As Func(Of Form, Boolean)
-        Return Function(f)
+    Public Function Press(button As String) As Action(Of Form)
+        Return Sub(f)
                    Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                    Messages.Add(If(text IsNot Nothing, CStr(text.GetValue(f)), f.Text))
                    Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
-                   Return True
-               End Function
+               End Sub
     End Function
 
     ''' <summary>Answers a file dialog with this path, or cancels it when the path is Nothing.</summary>
-    Public Function PickFile(path As String) As Func(Of Form, Boolean)
-        Return Function(f)
+    Public Function PickFile(path As String) As Action(Of Form)
+        Return Sub(f)
                    If path Is Nothing Then
                        f.DialogResult = DialogResult.Cancel
-                       Return True
+                       Return
                    End If
                    Controls(f).Where(Function(c) c.GetType() Is GetType(ComboBox)).ElementAt(1).Text = path
                    Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
-                   Return True
-               End Function
+               End Sub
     End Function
 
     Public Function Controls(parent As Control) As IEnumerable(Of Control)
