@@ -9,6 +9,7 @@ Friend Module Ui
     Private host As Form
     Private ReadOnly answers As New Queue(Of Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
+    Private answerError As Exception
     ''' <summary>Texts of the message boxes answered since the last Run.</summary>
     Public ReadOnly Messages As New List(Of String)
 
@@ -40,7 +41,14 @@ Friend Module Ui
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
                     handled.Add(f)
-                    answers.Dequeue()(f)
+                    Try
+                        answers.Dequeue()(f)
+                    Catch ex As Exception
+                        ' A dialog the test did not expect: close it, so that Run fails instead of hanging.
+                        answerError = ex
+                        answers.Clear()
+                        f.DialogResult = DialogResult.Cancel
+                    End Try
                     Return
                 End If
             Next
@@ -55,6 +63,7 @@ Friend Module Ui
         Start()
         Messages.Clear()
         SyncLock answers
+            answerError = Nothing
             answers.Clear()
             For Each a In given
                 answers.Enqueue(a)
@@ -87,6 +96,7 @@ Friend Module Ui
                 Throw New TimeoutException(unused & " dialog answers not used")
             End If
         Loop
+        If answerError IsNot Nothing Then Throw New TargetInvocationException(answerError)
         If err IsNot Nothing Then Throw New TargetInvocationException(err)
     End Sub
 
