@@ -31,7 +31,8 @@ Public Class MigrationFormTests
                    Assert.False(Migration.btnAvvia.Enabled)
                End Sub, Ui.PickFile(source), Ui.PickFile(target), Ui.Press("OK"))
         Assert.Equal({"The backup has been converted."}, Ui.Messages)
-        Assert.True(Ui.Get(Function() Migration.btnAvvia.Enabled AndAlso Migration.cmbMigrationSource.Enabled))
+        ' The inputs come back after the message box closes.
+        Ui.WaitFor(Function() Migration.btnAvvia.Enabled AndAlso Migration.cmbMigrationSource.Enabled)
         Assert.Equal(target, Ui.Get(Function() Migration.txtFileDestinazione.Text))
         Assert.Equal("accounts.xml,logs/day.txt #Licq", Made.ZipContent(target))
     End Sub

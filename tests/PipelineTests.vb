@@ -138,6 +138,9 @@ Public Class PipelineTests
         File.Copy("/bin/sleep", program)
         Dim running As Process = Process.Start(program, "30")
         Directory.CreateDirectory(folder)
+        Do Until Process.GetProcessesByName("dragon").Any()
+            Threading.Thread.Sleep(50)
+        Loop
         Try
             Ui.Run(Sub()
                        Main.Open()
@@ -146,6 +149,7 @@ Public Class PipelineTests
             Assert.Equal({"Please close Comodo Dragon before you go on."}, Ui.Messages)
         Finally
             running.Kill()
+            running.WaitForExit()
             Directory.Delete(folder, True)
         End Try
         Ui.Run(Sub() Main.Start("Comodo Dragon", True), Ui.Press("OK"))
