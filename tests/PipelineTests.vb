@@ -138,10 +138,8 @@ Public Class PipelineTests
         File.Copy("/bin/sleep", program)
         Dim running As Process = Process.Start(program, "30")
         Directory.CreateDirectory(folder)
-        Do Until Process.GetProcessesByName("dragon").Any()
-            Threading.Thread.Sleep(50)
-        Loop
         Try
+            Ui.WaitFor(Function() Process.GetProcessesByName("dragon").Any())
             Ui.Run(Sub()
                        Main.Open()
                        Main.Start("Comodo Dragon", True)
