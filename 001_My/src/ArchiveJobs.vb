@@ -166,7 +166,7 @@ Module ArchiveJobs
         ' The process name is compared case-insensitively. A single match stops the operation
         ' before any dialog opens.
         For i = 0 To processes.Length - 1
-            If UCase(processes(i).ProcessName) = UCase(processName) Then
+            If ZipBackup.HasProcessName(processes(i), processName) Then
                 MessageBox.Show(LocalizedText.UiText22 + " " + fileName + " " + LocalizedText.UiText23)
                 Exit Sub
             End If

@@ -275,9 +275,9 @@ Module ModArchiveTools
         targetFolder = folder
         processes = Process.GetProcesses()
         ' Process.ProcessName has no ".exe", so the Filename value must also lack it to match.
-        ' UCase makes the comparison case-insensitive.
+        ' The comparison is case-insensitive.
         For index = 0 To processes.Length - 1
-            If UCase(processes(index).ProcessName) = UCase(processName) Then
+            If ZipBackup.HasProcessName(processes(index), processName) Then
                 MessageBox.Show(LocalizedText.UiText22 & " " & fileName & " " & LocalizedText.UiText23)
                 Return
             End If

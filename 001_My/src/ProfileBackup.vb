@@ -311,7 +311,7 @@ Module ProfileBackup
         ' Any process with a matching name, compared case-insensitively, stops the whole operation
         ' before any dialog opens.
         For i As Integer = 0 To myProcesses.Length - 1
-            If UCase(myProcesses(i).ProcessName) <> UCase(UiText.OperaProcessName) Then
+            If Not ZipBackup.HasProcessName(myProcesses(i), UiText.OperaProcessName) Then
             Else
                 Dim Messagetokens() As String = {LocalizedText.UiText22, " ", _profileName, " ", LocalizedText.UiText23}
                 MessageBox.Show(String.Concat(Messagetokens))

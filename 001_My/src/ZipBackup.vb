@@ -29,6 +29,16 @@ Module ZipBackup
         Return worker
     End Function
 
+    ' Whether a process has the given name, ignoring case. Under Mono a process that has ended since
+    ' the list was taken can no longer tell its name, and it is passed over.
+    Friend Function HasProcessName(process As System.Diagnostics.Process, name As String) As Boolean
+        Try
+            Return UCase(process.ProcessName) = UCase(name)
+        Catch exception As InvalidOperationException
+            Return False
+        End Try
+    End Function
+
     'ZipBackup Functions
     'The ZipBackup Routine
     Private Sub BackupWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
@@ -197,7 +207,7 @@ Module ZipBackup
         For index As Integer = 0 To processes.Length - 1
 
             ' The comparison ignores case.
-            If UCase(processes(index).ProcessName) = UCase(processName) Then
+            If ZipBackup.HasProcessName(processes(index), processName) Then
                 Dim parts As String() = New String() {LocalizedText.UiText22, " ", backupName, " ", LocalizedText.UiText23}
                 Dim answer As DialogResult = MessageBox.Show(String.Concat(parts))
                 My.Forms.MainForm.DisableProgressbar()
