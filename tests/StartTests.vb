@@ -3,7 +3,8 @@ Imports System.Threading
 Public Class StartTests
     ''' <summary>
     ''' The program started through its own startup shows the main window with the switched-on
-    ''' programs and the modules, each menu item opens its window, and Exit ends the program.
+    ''' programs and the modules, each menu item opens its window (four of them again, with the same
+    ''' texts, after they are closed), and Exit ends the program.
     ''' </summary>
     <Fact>
     Public Sub StartShowsMainWindowAndMenusOpenTheirWindows()
@@ -24,6 +25,7 @@ Public Class StartTests
                 If main IsNot Nothing AndAlso CBool(main.Invoke(Function() main.StartButton.Text <> "")) Then Exit Do
             Loop
             Dim opened As New List(Of String)
+            Dim textsOf As Func(Of Form, String) = Function(f) f.Text & "|" & String.Join("|", Ui.Controls(f).Select(Function(c) c.Text))
             main.Invoke(New MethodInvoker(
                 Sub()
                     Dim items As List(Of String) = main.ModList.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList()
@@ -37,6 +39,15 @@ Public Class StartTests
                         item.PerformClick()
                         Dim shown As Form = Application.OpenForms.Cast(Of Form).Last()
                         opened.Add(shown.GetType().Name & ":" & shown.Text)
+                        ' A closed window is disposed: opened again, it is a new one with the same texts.
+                        If {main.OtherMenuItem, main.MigrationMenuItem, main.ReportMenuItem, main.UpdateMenuItem}.Contains(item) Then
+                            Dim texts As String = textsOf(shown)
+                            shown.Close()
+                            item.PerformClick()
+                            Dim again As Form = Application.OpenForms.Cast(Of Form).Last()
+                            Assert.NotSame(shown, again)
+                            Assert.Equal(texts, textsOf(again))
+                        End If
                     Next
                 End Sub))
             Assert.Equal({"BackupSettingsForm", "LanguageForm", "ModuleCreatorForm", "SoftwareOptimizerForm", "MigrationForm", "ReportSection", "UpdateForm", "AboutForm"}, opened.Select(Function(o) o.Split(":"c)(0)).ToArray())

@@ -7,6 +7,7 @@ Public Class MigrationForm
     Private oMigration As New Migration.migration
 
     Private Sub MigrationForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        MenuTextLocalizer.ApplyMenuTexts()
         ' Setting the index raises SelectedIndexChanged, which fills the destination list. The
         ' source list is DropDownList, so a source is always selected after this.
         cmbMigrationSource.SelectedIndex = 0

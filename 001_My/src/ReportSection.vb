@@ -19,4 +19,8 @@ Public Class ReportSection
         Controls.AddRange(labels)
     End Sub
 
+    Private Sub ReportSection_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        MenuTextLocalizer.ApplyMenuTexts()
+    End Sub
+
 End Class

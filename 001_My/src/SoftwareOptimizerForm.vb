@@ -19,6 +19,7 @@ Partial Public NotInheritable Class SoftwareOptimizerForm
     End Sub
 
     Private Sub SoftwareOptimizerForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        MenuTextLocalizer.ApplyMenuTexts()
         cmb_SoftwareOttimizzazione.SelectedIndex = 0
         listSoftwareInfo.Items.Clear()
         listSoftwareOptimization.Items.Clear()

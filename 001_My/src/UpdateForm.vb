@@ -23,6 +23,7 @@ Public Class UpdateForm
     End Sub
 
     Private Sub UpdateForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        MenuTextLocalizer.ApplyMenuTexts()
         CurrentVersionLabel.Text = ProgramInfo.ProductVersion
         UpdateButton.Text = LocalizedText.UpdateText
     End Sub
