@@ -65,6 +65,8 @@ Friend Module Ui
         SyncLock answers
             answerError = Nothing
             answers.Clear()
+            ' No dialog is open between runs, even when the last one has not been seen to close.
+            handled.Clear()
             For Each a In given
                 answers.Enqueue(a)
             Next

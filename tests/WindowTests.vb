@@ -45,7 +45,8 @@ Public Class WindowTests
 
     ''' <summary>
     ''' The module creator refuses a name or folder under three characters, fills the boxes from the
-    ''' browse buttons, clears them on Cancel and opens the help window.
+    ''' browse buttons, writes a module with a portable folder, clears them on Cancel and opens the
+    ''' help window.
     ''' </summary>
     <Fact>
     Public Sub ModuleCreatorChecksAndFillsItsBoxes()
@@ -72,6 +73,21 @@ Public Class WindowTests
                End Sub, Ui.PickFile(program), Ui.Press("OK"))
         Assert.EndsWith("prog.exe", Ui.Get(Function() Forms.ModuleCreatorForm.txt_nome_file.Text))
         Assert.Equal(folder, Ui.Get(Function() Forms.ModuleCreatorForm.txt_cartella.Text))
+
+        ' Create turns the folder into its placeholder; Cancel in the save dialog writes nothing.
+        Dim notes As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "AlphaNotes")
+        Dim saved As String = Path.Combine(folder, "alpha.mdl")
+        Dim create As Action = Sub()
+                                   Forms.ModuleCreatorForm.txt_nome_software.Text = "Alpha Notes"
+                                   Forms.ModuleCreatorForm.txt_cartella.Text = notes
+                                   Forms.ModuleCreatorForm.btn_crea_modulo.PerformClick()
+                               End Sub
+        Ui.Run(create, Ui.PickFile(Nothing))
+        Assert.Equal("%AppData%/AlphaNotes", Ui.Get(Function() Forms.ModuleCreatorForm.txt_cartella.Text))
+        Assert.Equal(before, Directory.GetFiles(Path.Combine(AppContext.BaseDirectory, "mod")).Length)
+        Ui.Run(create, Ui.PickFile(saved), Ui.Press("OK"))
+        Assert.Contains("Software=Alpha Notes", File.ReadAllLines(saved))
+        Assert.Contains("Folder=%AppData%/AlphaNotes", File.ReadAllLines(saved))
 
         Ui.Run(Sub() Forms.ModuleCreatorForm.btnAiuto.PerformClick())
         Assert.True(Ui.Get(Function() Forms.MainWindow.Visible))

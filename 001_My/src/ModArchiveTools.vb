@@ -321,7 +321,8 @@ Module ModArchiveTools
 #Region "Format Encode Windows Path"
     ''' <summary>
     ''' Only the first matching special folder is replaced. UserProfile is tested last because most
-    ''' of the folders above lie beneath it.
+    ''' of the folders above lie beneath it. A special folder with no path on this system (under
+    ''' Mono, Program Files and Windows) is passed over.
     ''' </summary>
     Public Function ToPortablePath(ByVal folder As String) As String
         Dim str As String
@@ -330,39 +331,44 @@ Module ModArchiveTools
         ' The x86 folder is tested first because "C:\Program Files (x86)" contains "C:\Program
         ' Files". On 32-bit Windows both folders are the same, so that path gets the plain
         ' ProgramFiles placeholder.
-        If folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86)) Then
+        If HasSpecialFolder(folder, Environment.SpecialFolder.ProgramFilesX86) Then
             If Environment.Is64BitOperatingSystem Then
                 str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86), UiText.ProgramFilesX86)
             Else
                 str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), UiText.ProgramFiles)
             End If
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.ProgramFiles) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), UiText.ProgramFiles)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.ApplicationData) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), UiText.AppData)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.LocalApplicationData) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), UiText.LocalAppData)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.Windows)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.Windows) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.Windows), UiText.Windows)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.DesktopDirectory) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), UiText.Desktop)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.Fonts)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.Fonts) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.Fonts), UiText.Fonts)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.Personal)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.Personal) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.Personal), UiText.Documents)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.MyMusic) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.MyMusic), UiText.MyMusic)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.MyPictures) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.MyPictures), UiText.MyPictures)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.MyVideos)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.MyVideos) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.MyVideos), UiText.Videos)
-        ElseIf folder.Contains(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) Then
+        ElseIf HasSpecialFolder(folder, Environment.SpecialFolder.UserProfile) Then
             str = folder.Replace(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), UiText.UserProfileFolder)
         Else
             str = folder
         End If
 
         Return str
+    End Function
+
+    ''' <summary>True when the special folder has a path here and the folder contains it.</summary>
+    Private Function HasSpecialFolder(ByVal folder As String, ByVal special As Environment.SpecialFolder) As Boolean
+        Return Environment.GetFolderPath(special) <> "" AndAlso folder.Contains(Environment.GetFolderPath(special))
     End Function
 
     ''' <summary>
