@@ -86,8 +86,9 @@ Public Class WindowTests
         Assert.Equal("%AppData%/AlphaNotes", Ui.Get(Function() Forms.ModuleCreatorForm.txt_cartella.Text))
         Assert.Equal(before, Directory.GetFiles(Path.Combine(AppContext.BaseDirectory, "mod")).Length)
         Ui.Run(create, Ui.PickFile(saved), Ui.Press("OK"))
-        Assert.Contains("Software=Alpha Notes", File.ReadAllLines(saved))
-        Assert.Contains("Folder=%AppData%/AlphaNotes", File.ReadAllLines(saved))
+        Dim lines As String() = File.ReadAllLines(saved)
+        Assert.Contains("Software=Alpha Notes", lines)
+        Assert.Contains("Folder=%AppData%/AlphaNotes", lines)
 
         Ui.Run(Sub() Forms.ModuleCreatorForm.btnAiuto.PerformClick())
         Assert.True(Ui.Get(Function() Forms.MainWindow.Visible))

@@ -368,7 +368,8 @@ Module ModArchiveTools
 
     ''' <summary>True when the special folder has a path here and the folder contains it.</summary>
     Private Function HasSpecialFolder(ByVal folder As String, ByVal special As Environment.SpecialFolder) As Boolean
-        Return Environment.GetFolderPath(special) <> "" AndAlso folder.Contains(Environment.GetFolderPath(special))
+        Dim specialPath As String = Environment.GetFolderPath(special)
+        Return specialPath <> "" AndAlso folder.Contains(specialPath)
     End Function
 
     ''' <summary>
