@@ -68,7 +68,8 @@ End Class
 Public Class MigrationTests
     ''' <summary>
     ''' A backup of program X converted to a new file under program Y keeps its entries and carries
-    ''' Y's name; the state reaches 99.
+    ''' Y's name; the state reaches 99. The same converter then takes a file that is no zip: the
+    ''' state starts again and ends at 7, and no new backup is written.
     ''' </summary>
     <Fact>
     Public Sub ConversionRepacksTheBackupUnderTheNewName()
@@ -85,6 +86,17 @@ Public Class MigrationTests
         Loop
         Assert.Equal(99, converter.StatoConversione)
         Assert.Equal("accounts.xml,logs/a.txt #Licq", Made.ZipContent(target))
+
+        Dim broken As String = Path.Combine(folder, "broken.hbr")
+        Dim notMade As String = Path.Combine(folder, "z.hbr")
+        File.WriteAllText(broken, "no zip")
+        converter.MigrazioneBackupStessoEngine(broken, notMade, "Licq")
+        limit = Now.AddSeconds(30)
+        Do Until converter.StatoConversione >= 7 OrElse Now > limit
+            Thread.Sleep(50)
+        Loop
+        Assert.Equal(7, converter.StatoConversione)
+        Assert.False(File.Exists(notMade))
     End Sub
 
     ''' <summary>A file that is no zip reads as HBR_ERROR, and the file is released afterwards.</summary>

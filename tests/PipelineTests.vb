@@ -33,7 +33,8 @@ Public Class PipelineTests
 
     ''' <summary>
     ''' Opera: the backup holds the archives of its browser and mail folders, and restore puts both
-    ''' folders back.
+    ''' folders back; an installation's own profile folder is the one backed up and restored. A file
+    ''' that is no zip shows its error.
     ''' </summary>
     <Fact>
     Public Sub OperaBacksUpBothFoldersAndRestoresThem()
@@ -57,9 +58,28 @@ Public Class PipelineTests
             Main.WaitForEnd()
             Assert.Equal("marks", File.ReadAllText(Path.Combine(browser, "Opera Stable", "Bookmarks")))
             Assert.Equal("letters", File.ReadAllText(Path.Combine(mail, "Mail", "inbox.mbs")))
+
+            ' Under Mono the Program Files (x86) folder is an empty string, so the installation is at the root.
+            Made.Files("/Opera/profile", "bookmarks.adr=installed", "mail/inbox.mbs=own letters")
+            backup = Path.Combine(Ui.TempFolder(), "installed.hbr")
+            Ui.Run(Sub() Main.Start("Opera", True), Ui.PickFile(backup), Ui.Press("OK"))
+            Main.WaitForEnd()
+            Assert.Equal({Done}, Ui.Messages)
+            Directory.Delete("/Opera/profile", True)
+            Directory.CreateDirectory("/Opera/profile/mail")
+            Ui.Run(Sub() Main.Start("Opera", False), Ui.PickFile(backup), Ui.Press("OK"))
+            Main.WaitForEnd()
+            Assert.Equal("installed", File.ReadAllText("/Opera/profile/bookmarks.adr"))
+            Assert.Equal("own letters", File.ReadAllText("/Opera/profile/mail/inbox.mbs"))
+
+            File.WriteAllText(backup, "no zip")
+            Ui.Run(Sub() Main.Start("Opera", False), Ui.PickFile(backup), Ui.Press("OK"))
+            Main.WaitForEnd()
+            Assert.NotEqual(Done, Assert.Single(Ui.Messages))
         Finally
             Directory.Delete(browser, True)
             Directory.Delete(mail, True)
+            If Directory.Exists("/Opera") Then Directory.Delete("/Opera", True)
         End Try
     End Sub
 
@@ -93,8 +113,9 @@ Public Class PipelineTests
     End Sub
 
     ''' <summary>
-    ''' Restore refuses a backup made for another program, skips entries whose path leaves the
-    ''' folder and never writes desktop.ini; a cancelled dialog gives Start back.
+    ''' Restore refuses a backup made for another program without the info message, shows the error
+    ''' of a file that is no zip, skips entries whose path leaves the folder and never writes
+    ''' desktop.ini; a cancelled dialog gives Start back.
     ''' </summary>
     <Fact>
     Public Sub RestoreChecksTheCommentAndSkipsForeignPaths()
@@ -109,10 +130,15 @@ Public Class PipelineTests
             Ui.Run(Sub()
                        Main.Open()
                        Main.Start("Comodo Dragon", False)
-                   End Sub, Ui.PickFile(other), Ui.Press("OK"), Ui.Press("OK"))
+                   End Sub, Ui.PickFile(other), Ui.Press("OK"))
             Main.WaitForEnd()
-            Assert.Equal("You have choosed Comodo Dragon, but the backup file is associated to Google Chrome", Ui.Messages(0))
+            Assert.Equal({"You have choosed Comodo Dragon, but the backup file is associated to Google Chrome"}, Ui.Messages)
             Assert.False(File.Exists(Path.Combine(folder, "a.txt")))
+
+            File.WriteAllText(other, "no zip")
+            Ui.Run(Sub() Main.Start("Comodo Dragon", False), Ui.PickFile(other), Ui.Press("OK"))
+            Main.WaitForEnd()
+            Assert.NotEqual(Done, Assert.Single(Ui.Messages))
 
             Ui.Run(Sub() Main.Start("Comodo Dragon", False), Ui.PickFile(tricky), Ui.Press("OK"))
             Main.WaitForEnd()

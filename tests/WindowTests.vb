@@ -151,7 +151,10 @@ Public Class WindowTests
         Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(2, 10).ToArgb())
     End Sub
 
-    ''' <summary>The tab control paints close indicators; a click on the selected one closes the tab.</summary>
+    ''' <summary>
+    ''' The tab control paints close indicators and the selected tab in its colour, also with the
+    ''' focus; a click on the selected one closes the tab.
+    ''' </summary>
     <Fact>
     Public Sub OwnerDrawTabControlPaintsAndClosesTabs()
         Dim result As String = Ui.Get(Function()
@@ -165,12 +168,17 @@ Public Class WindowTests
                                           Dim shot As New Bitmap(300, 100)
                                           tabs.DrawToBitmap(shot, New Rectangle(0, 0, 300, 100))
                                           Dim cross As Color = shot.GetPixel(bounds.Right - 20 + 8, 4 + 8)
+                                          Dim focusedShot As New Bitmap(300, 100)
+                                          Using focused As Graphics = Graphics.FromImage(focusedShot)
+                                              GetType(OwnerDrawTabControl).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tabs, {New DrawItemEventArgs(focused, tabs.Font, bounds, 0, DrawItemState.Selected Or DrawItemState.Focus)})
+                                          End Using
+                                          Dim fill As Color = focusedShot.GetPixel(bounds.X + 1, bounds.Y + 1)
                                           GetType(OwnerDrawTabControl).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tabs, {New MouseEventArgs(MouseButtons.Left, 1, bounds.Right - 12, 10, 0)})
                                           Dim left As String = String.Join(",", tabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
                                           host.Close()
-                                          Return cross.Name & " " & left
+                                          Return cross.Name & " " & fill.Name & " " & left
                                       End Function)
-        Assert.Equal("ffff0000 Second", result)
+        Assert.Equal("ffff0000 ff0000ff Second", result)
     End Sub
 End Class
 

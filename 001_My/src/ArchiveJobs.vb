@@ -32,25 +32,27 @@ Module ArchiveJobs
         Dim targetFile As String = archivePath
 
         Dim prefixLength As Integer
-        Dim fileStream As FileStream = File.Create(targetFile)
-        Dim zipStream As New ZipOutputStream(fileStream)
-        With zipStream
-            .SetLevel(3)
-            .Password = ""
+        ' Using closes the archive file even when a source file cannot be read.
+        Using fileStream As FileStream = File.Create(targetFile)
+            Dim zipStream As New ZipOutputStream(fileStream)
+            With zipStream
+                .SetLevel(3)
+                .Password = ""
 
-            worker.ReportProgress(40)
-            ' Entry names are made relative by cutting this many characters, so the separator
-            ' after the folder must be counted. For example, "C:\Data" is 7 characters plus 1
-            ' gives 8, turning "C:\Data\a.txt" into "a.txt". "C:\Data\" already has its separator,
-            ' so it gives 8 as well.
-            prefixLength = sourceFolder.Length + If(sourceFolder.EndsWith("\"), 0, 1)
-            AddFolderToZip(sourceFolder, zipStream, prefixLength)
-            worker.ReportProgress(70)
-            ' With IsStreamOwner set, closing the zip stream also closes the underlying file
-            ' stream.
-            .IsStreamOwner = True
-            .Close()
-        End With
+                worker.ReportProgress(40)
+                ' Entry names are made relative by cutting this many characters, so the separator
+                ' after the folder must be counted. For example, "C:\Data" is 7 characters plus 1
+                ' gives 8, turning "C:\Data\a.txt" into "a.txt". "C:\Data\" already has its separator,
+                ' so it gives 8 as well.
+                prefixLength = sourceFolder.Length + If(sourceFolder.EndsWith("\"), 0, 1)
+                AddFolderToZip(sourceFolder, zipStream, prefixLength)
+                worker.ReportProgress(70)
+                ' With IsStreamOwner set, closing the zip stream also closes the underlying file
+                ' stream.
+                .IsStreamOwner = True
+                .Close()
+            End With
+        End Using
         worker.ReportProgress(100)
     End Sub
 
@@ -61,7 +63,7 @@ Module ArchiveJobs
 
     ''' <summary>
     ''' Button1 is re-enabled on every outcome. The info message appears only on success, and an
-    ''' exception from DoWork is left unreported here.
+    ''' exception from DoWork shows its own message.
     ''' </summary>
     Private Sub ZipWorker_RunWorkerCompleted(ByVal e As Object, ByVal f As RunWorkerCompletedEventArgs)
         ' This method will be called when the worker has completed or be cancelled
@@ -69,6 +71,7 @@ Module ArchiveJobs
         If f.Cancelled Then
             My.Forms.MainForm.StartButton.Enabled = True
         ElseIf f.Error IsNot Nothing Then
+            MessageBox.Show(f.Error.Message)
             My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
@@ -145,6 +148,7 @@ Module ArchiveJobs
         If f.Cancelled Then
             My.Forms.MainForm.StartButton.Enabled = True
         ElseIf f.Error IsNot Nothing Then
+            MessageBox.Show(f.Error.Message)
             My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
@@ -255,6 +259,7 @@ Module ArchiveJobs
                 hkey = key.CreateSubKey(keyname)
             End If
             hkey.SetValue(valuename, value)
+            hkey.Close()
             Console.WriteLine(UiText.WroteValueFormat(), value, valuename)
         Catch ex As Exception
             Console.WriteLine(UiText.WriteErrorPrefix() + ex.Message)
@@ -269,6 +274,7 @@ Module ArchiveJobs
                 Throw New Exception(UiText.KeyNotFoundMessage())
             End If
             value = hkey.GetValue(valuename)
+            hkey.Close()
             Console.WriteLine(UiText.ReadValueFormat(), value, valuename)
             MessageBox.Show(String.Format(UiText.ReadValueFormat(), value, valuename))
         Catch ex As Exception

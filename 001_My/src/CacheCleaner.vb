@@ -287,7 +287,7 @@ Module CacheCleaner
 
             If old_version_checked = True Then
 
-                If OperaOptimizationValues.OldVersionsSize <> UiText.zq() Or OperaOptimizationValues.OldVersionsSize <> "" Then
+                If OperaOptimizationValues.OldVersionsSize <> UiText.zq() And OperaOptimizationValues.OldVersionsSize <> "" Then
 
                     ' Each entry of OldVersions is a folder path, removed with all its contents.
                     ' An empty list removes nothing.

@@ -90,13 +90,17 @@ Public NotInheritable Class ColorRadioButton
         canvas.SmoothingMode = SmoothingMode.AntiAlias
         If Checked Then
             If Me.CheckedColor <> Color.Empty Then
-                canvas.FillEllipse(New SolidBrush(CheckedColor), rectangleOuter)
+                Using fill As New SolidBrush(CheckedColor)
+                    canvas.FillEllipse(fill, rectangleOuter)
+                End Using
                 canvas.FillEllipse(radialGradientBrush, rectangleInner)
                 canvas.DrawEllipse(outerBorderPen, rectangleOuter)
             End If
         Else
             If Me.UncheckedColor <> Color.Empty Then
-                canvas.FillEllipse(New SolidBrush(Me.UncheckedColor), rectangleOuter)
+                Using fill As New SolidBrush(Me.UncheckedColor)
+                    canvas.FillEllipse(fill, rectangleOuter)
+                End Using
                 canvas.FillEllipse(radialGradientBrush, rectangleInner)
                 canvas.DrawEllipse(outerBorderPen, rectangleOuter)
             End If

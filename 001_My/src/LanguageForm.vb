@@ -47,7 +47,8 @@ Partial Public NotInheritable Class LanguageForm
                     leggiLingue.Load(result(i))
 
                     ' The combo shows the first messaggi_nome_lingua element of each file. If a
-                    ' file lacks it, the exception ends the loop and later files are not listed.
+                    ' file lacks it, the exception ends the loop with its message and later files
+                    ' are not listed.
                     combo_scelta_lingua.Items.Add(leggiLingue.GetElementsByTagName("messaggi_nome_lingua").Item(0).InnerText)
 
                     ' Keeps the last seven characters of the path and then drops ".xml", so a file
@@ -78,7 +79,7 @@ Partial Public NotInheritable Class LanguageForm
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
 

@@ -28,23 +28,25 @@ Module ModArchiveTools
             worker.ReportProgress(10)
 
             Dim outputPath As String = saveTo
-            Dim fsOut As FileStream = File.Create(outputPath)
-            Dim zipStream As ZipOutputStream = New ZipOutputStream(fsOut)
-            zipStream.SetLevel(3)
-            zipStream.Password = ""
-            worker.ReportProgress(30)
+            ' Using closes the archive file even when a source file cannot be read.
+            Using fsOut As FileStream = File.Create(outputPath)
+                Dim zipStream As ZipOutputStream = New ZipOutputStream(fsOut)
+                zipStream.SetLevel(3)
+                zipStream.Password = ""
+                worker.ReportProgress(30)
 
-            ' The offset drops the source folder and its separator so entries are stored relative
-            ' to it. Example: "C:\Data" has length 7, plus 1 gives 8, and
-            ' "C:\Data\a.txt".Substring(8) is "a.txt".
-            Dim baseLength As Integer = FolderToExtract.Length
-            If Not FolderToExtract.EndsWith("\") Then baseLength += 1
-            AddFolderToZip(FolderToExtract, zipStream, baseLength)
-            worker.ReportProgress(70)
-            ' With IsStreamOwner set, Close also closes fsOut. Closing the zip stream finishes the
-            ' archive.
-            zipStream.IsStreamOwner = True
-            zipStream.Close()
+                ' The offset drops the source folder and its separator so entries are stored relative
+                ' to it. Example: "C:\Data" has length 7, plus 1 gives 8, and
+                ' "C:\Data\a.txt".Substring(8) is "a.txt".
+                Dim baseLength As Integer = FolderToExtract.Length
+                If Not FolderToExtract.EndsWith("\") Then baseLength += 1
+                AddFolderToZip(FolderToExtract, zipStream, baseLength)
+                worker.ReportProgress(70)
+                ' With IsStreamOwner set, Close also closes fsOut. Closing the zip stream finishes the
+                ' archive.
+                zipStream.IsStreamOwner = True
+                zipStream.Close()
+            End Using
             worker.ReportProgress(100)
         End If
 
@@ -67,13 +69,14 @@ Module ModArchiveTools
 
     ''' <summary>
     ''' The progress bar is disabled in every outcome. The info message appears only when the work
-    ''' finished without cancellation or error.
+    ''' finished without cancellation or error; an error shows its own message.
     ''' </summary>
     Private Sub asyncWorkerStartCompressFolder_RunWorkerCompleted(ByVal sender As Object,
         ByVal e As RunWorkerCompletedEventArgs)
         If e.Cancelled Then
             MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
@@ -203,6 +206,7 @@ Module ModArchiveTools
         If e.Cancelled Then
             MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
@@ -213,15 +217,16 @@ Module ModArchiveTools
 #Region "Modules"
     ''' <summary>
     ''' Only top-level .mdl files are read. A file without the name key adds an empty item. If a
-    ''' read fails, the items added before it stay in the list.
+    ''' read fails, or the mod folder is missing, its message shows and the items added before it
+    ''' stay in the list.
     ''' </summary>
     Public Sub LoadModList()
         Dim modFiles As ReadOnlyCollection(Of String)
         Dim index As Integer
         Dim ini As IniTools.IniFile
 
-        modFiles = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\mod", FileIO.SearchOption.SearchTopLevelOnly, "*.mdl")
         Try
+            modFiles = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\mod", FileIO.SearchOption.SearchTopLevelOnly, "*.mdl")
             If modFiles.Count > 0 Then
                 For index = 0 To modFiles.Count - 1
                     ini = New IniTools.IniFile()
@@ -235,7 +240,7 @@ Module ModArchiveTools
 
     ''' <summary>
     ''' A match does not stop the loop, so every settings file with this name starts its own
-    ''' operation. Any exception ends the scan without a message.
+    ''' operation. Any exception ends the scan with its message.
     ''' </summary>
     Public Sub InstallMatchingMod(ByVal modName As String)
         Dim modFiles As ReadOnlyCollection(Of String)
@@ -245,8 +250,8 @@ Module ModArchiveTools
         Dim folder As String
         Dim software As String
 
-        modFiles = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\mod", FileIO.SearchOption.SearchTopLevelOnly, UiText.ModFilePattern)
         Try
+            modFiles = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\mod", FileIO.SearchOption.SearchTopLevelOnly, UiText.ModFilePattern)
             If modFiles.Count > 0 Then
                 For index = 0 To modFiles.Count - 1
                     ini = New IniTools.IniFile()
@@ -262,6 +267,7 @@ Module ModArchiveTools
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

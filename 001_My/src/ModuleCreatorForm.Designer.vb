@@ -240,7 +240,7 @@ Partial Class ModuleCreatorForm
         Me.btn_Annulla.Name = "btn_Annulla"
         Me.btn_Annulla.Size = New System.Drawing.Size(170, 30)
         Me.btn_Annulla.TabIndex = 18
-        Me.btn_Annulla.Text = Global.My.Resources.btn_crea
+        Me.btn_Annulla.Text = "Cancel"
         Me.btn_Annulla.UseVisualStyleBackColor = False
         '
         'ModuleCreatorForm

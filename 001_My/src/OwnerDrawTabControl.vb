@@ -122,7 +122,10 @@ Partial Public NotInheritable Class OwnerDrawTabControl
         For Each page As TabPage In Me.TabPages
             ' Every caption is measured in the control's Font, not the page's own, since that is
             ' the font DrawTabItem paints with.
-            Dim textSize As SizeF = page.CreateGraphics().MeasureString(page.Text, Me.Font)
+            Dim textSize As SizeF
+            Using pageGraphics As Graphics = page.CreateGraphics()
+                textSize = pageGraphics.MeasureString(page.Text, Me.Font)
+            End Using
 
             ' CInt rounds to nearest, so 60.4 becomes 60; a caption can measure a fraction wider
             ' than the stored width.
@@ -158,7 +161,8 @@ Partial Public NotInheritable Class OwnerDrawTabControl
         selectedTabBrush = New SolidBrush(_selectedTabColor)
         unselectedTabBrush = New SolidBrush(_unselectedTabColor)
 
-        If e.State = DrawItemState.Selected Then
+        ' The state may carry other flags, such as Focus, beside Selected.
+        If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             e.Graphics.FillRectangle(selectedTabBrush, tabBounds)
             ' Text is inset by _padding, matching the padding UpdateItemSize adds on each side.
             e.Graphics.DrawString(tabText, Me.Font, selectedTextBrush, New PointF(tabBounds.X + _padding, tabBounds.Y + _padding))
@@ -168,7 +172,7 @@ Partial Public NotInheritable Class OwnerDrawTabControl
         End If
 
         If _showIndicators Then
-            If e.State = DrawItemState.Selected Then
+            If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 ' X is the tab's right edge minus _indicatorOffset.X; Y is _indicatorOffset.Y
                 ' alone, measured from the control's top. OnMouseClick and OnMouseMove repeat this
                 ' position, so keep the three alike.
@@ -177,6 +181,11 @@ Partial Public NotInheritable Class OwnerDrawTabControl
                 e.Graphics.DrawImage(_inactiveIndicatorImage, New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y))
             End If
         End If
+
+        selectedTextBrush.Dispose()
+        unselectedTextBrush.Dispose()
+        selectedTabBrush.Dispose()
+        unselectedTabBrush.Dispose()
     End Sub
 
     Private Sub CreateIndicatorImages()
@@ -251,14 +260,16 @@ Partial Public NotInheritable Class OwnerDrawTabControl
                 Dim tabBounds As Rectangle = GetTabRect(SelectedIndex)
                 Dim indicatorBounds As Rectangle = New Rectangle(New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y), New Size(_indicatorWidth, _indicatorHeight))
 
-                If indicatorBounds.Contains(e.Location) Then
-                    ' Drawn straight onto the control, outside painting, so the next repaint
-                    ' replaces it.
-                    Me.CreateGraphics().DrawImage(_hoverIndicatorImage, New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y))
-                    Return
-                End If
+                Using controlGraphics As Graphics = Me.CreateGraphics()
+                    If indicatorBounds.Contains(e.Location) Then
+                        ' Drawn straight onto the control, outside painting, so the next repaint
+                        ' replaces it.
+                        controlGraphics.DrawImage(_hoverIndicatorImage, New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y))
+                        Return
+                    End If
 
-                Me.CreateGraphics().DrawImage(_indicatorImage, New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y))
+                    controlGraphics.DrawImage(_indicatorImage, New Point(tabBounds.X + tabBounds.Width - _indicatorOffset.X, _indicatorOffset.Y))
+                End Using
             Catch ex As Exception
             End Try
         End If

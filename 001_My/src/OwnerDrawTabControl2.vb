@@ -52,6 +52,8 @@ Friend NotInheritable Class OwnerDrawTabControl2
         ' in one step.
         bm = New Bitmap(Me.Width, Me.Height)
         g = Graphics.FromImage(bm)
+        ' The selected tab's title is drawn in this bold font, released with the bitmap below.
+        Dim boldFont As New Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold)
 
         Try
 
@@ -65,7 +67,7 @@ Friend NotInheritable Class OwnerDrawTabControl2
 
         g.Clear(Color.Gainsboro)
 
-        g.FillRectangle(Me.CreateBrush(Color.Gainsboro), New Rectangle(10, 10, ItemSize.Height + 3, Me.Height))
+        g.FillRectangle(Brushes.Gainsboro, New Rectangle(10, 10, ItemSize.Height + 3, Me.Height))
 
 
         For i = 0 To Me.TabCount - 1
@@ -74,17 +76,17 @@ Friend NotInheritable Class OwnerDrawTabControl2
 
             r = Me.GetTabRect(i)
 
-            g.DrawLine(New System.Drawing.Pen(Color.Black), New Point(r.Right, r.Top), New Point(r.Right, r.Bottom))
+            g.DrawLine(Pens.Black, New Point(r.Right, r.Top), New Point(r.Right, r.Bottom))
 
-            g.DrawLine(New System.Drawing.Pen(Color.Black), New Point(r.Left, r.Top), New Point(r.Left, r.Bottom))
+            g.DrawLine(Pens.Black, New Point(r.Left, r.Top), New Point(r.Left, r.Bottom))
 
             If i <> Me.SelectedIndex Then
 
                 ' This fill covers the left line just drawn, and the grey line below clears the
                 ' right one.
-                g.FillRectangle(New System.Drawing.SolidBrush(Color.Gainsboro), r)
+                g.FillRectangle(Brushes.Gainsboro, r)
 
-                g.DrawLine(New System.Drawing.Pen(Color.Gainsboro), New Point(r.Right, r.Top), New Point(r.Right, r.Bottom))
+                g.DrawLine(Pens.Gainsboro, New Point(r.Right, r.Top), New Point(r.Right, r.Bottom))
 
                 If ImageList IsNot Nothing Then
 
@@ -131,9 +133,10 @@ Friend NotInheritable Class OwnerDrawTabControl2
                 Dim b As New Drawing2D.LinearGradientBrush(r, Color.Gainsboro, Color.Gainsboro, 90.0F)
                 b.InterpolationColors = cb
                 g.FillRectangle(b, r)
+                b.Dispose()
 
                 g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-                g.DrawLine(New System.Drawing.Pen(Color.Black), New Point(r.Left, r.Top), New Point(r.Left, r.Bottom))
+                g.DrawLine(Pens.Black, New Point(r.Left, r.Top), New Point(r.Left, r.Bottom))
 
                 If ImageList IsNot Nothing Then
 
@@ -147,21 +150,21 @@ Friend NotInheritable Class OwnerDrawTabControl2
 
                         Else
 
-                            g.DrawString(TabPages(i).Text, New Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold), Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center,
+                            g.DrawString(TabPages(i).Text, boldFont, Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center,
                                          .LineAlignment = StringAlignment.Center})
 
                         End If
 
                     Catch ex As Exception
 
-                        g.DrawString(TabPages(i).Text, New Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold), Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center,
+                        g.DrawString(TabPages(i).Text, boldFont, Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center,
                                      .LineAlignment = StringAlignment.Center})
 
                     End Try
 
                 Else
 
-                    g.DrawString(TabPages(i).Text, New Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold), Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center, _
+                    g.DrawString(TabPages(i).Text, boldFont, Brushes.DimGray, r, New StringFormat With {.Alignment = StringAlignment.Center, _
                                  .LineAlignment = StringAlignment.Center})
 
                 End If
@@ -170,10 +173,11 @@ Friend NotInheritable Class OwnerDrawTabControl2
 
         Next
 
-        e.Graphics.DrawImage(bm.Clone, 0, 0)
+        e.Graphics.DrawImage(bm, 0, 0)
 
         g.Dispose()
         bm.Dispose()
+        boldFont.Dispose()
 
     End Sub
 

@@ -41,63 +41,67 @@ Module ProfileBackup
         My.Computer.FileSystem.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera")
 
         ' File.Create overwrites any file already at the chosen path.
-        Dim fileStreamOutBrowser As System.IO.FileStream = File.Create(_selectedFile)
-        Dim fileStreamOutMailProfile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip")
-        Dim fileStreamOutOperaSharedprofile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip")
-        Dim destinationStreamBrowser As New ZipOutputStream(fileStreamOutBrowser)
-        Dim destinationStreamMailProfile As New ZipOutputStream(fileStreamOutMailProfile)
-        Dim destinationStreamOperaSharedprofile As New ZipOutputStream(fileStreamOutOperaSharedprofile)
+        ' The three files are closed by Using even when a folder cannot be compressed.
+        Using fileStreamOutBrowser As System.IO.FileStream = File.Create(_selectedFile)
+            Using fileStreamOutMailProfile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip")
+                Using fileStreamOutOperaSharedprofile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip")
+                    Dim destinationStreamBrowser As New ZipOutputStream(fileStreamOutBrowser)
+                    Dim destinationStreamMailProfile As New ZipOutputStream(fileStreamOutMailProfile)
+                    Dim destinationStreamOperaSharedprofile As New ZipOutputStream(fileStreamOutOperaSharedprofile)
 
-        ' Level 3 on the 0 to 9 scale trades compression ratio for speed.
-        destinationStreamBrowser.SetLevel(3)
-        destinationStreamMailProfile.SetLevel(3)
-        destinationStreamOperaSharedprofile.SetLevel(3)
+                    ' Level 3 on the 0 to 9 scale trades compression ratio for speed.
+                    destinationStreamBrowser.SetLevel(3)
+                    destinationStreamMailProfile.SetLevel(3)
+                    destinationStreamOperaSharedprofile.SetLevel(3)
 
-        destinationStreamBrowser.Password = ""
-        destinationStreamMailProfile.Password = ""
-        destinationStreamOperaSharedprofile.Password = ""
+                    destinationStreamBrowser.Password = ""
+                    destinationStreamMailProfile.Password = ""
+                    destinationStreamOperaSharedprofile.Password = ""
 
-        ' This is the number of characters to cut from each full path to get the entry name,
-        ' including the separator. For "C:\data" the offset is 8, so "C:\data\a\b.txt" becomes
-        ' "a\b.txt". A path already ending in "\" gets no extra character.
-        Dim prefixDirBrowser As Integer = _selectedPath.Length + If(_selectedPath.EndsWith("\"), 0, 1)
-        Dim prefixDirMailProfile As Integer = _operaProfilePathTemp.Length + If(_operaProfilePathTemp.EndsWith("\"), 0, 1)
-        Dim prefixDirOperaSharedprofile As Integer = _operaSharedProfilePathTemp.Length + If(_operaSharedProfilePathTemp.EndsWith("\"), 0, 1)
+                    ' This is the number of characters to cut from each full path to get the entry name,
+                    ' including the separator. For "C:\data" the offset is 8, so "C:\data\a\b.txt" becomes
+                    ' "a\b.txt". A path already ending in "\" gets no extra character.
+                    Dim prefixDirBrowser As Integer = _selectedPath.Length + If(_selectedPath.EndsWith("\"), 0, 1)
+                    Dim prefixDirMailProfile As Integer = _operaProfilePath.Length + If(_operaProfilePath.EndsWith("\"), 0, 1)
+                    Dim prefixDirOperaSharedprofile As Integer = _operaSharedProfilePath.Length + If(_operaSharedProfilePath.EndsWith("\"), 0, 1)
 
-        worker1.ReportProgress(15)
+                    worker1.ReportProgress(15)
 
-        CompressFolder(_operaProfilePathTemp, destinationStreamMailProfile, prefixDirMailProfile)
+                    CompressFolder(_operaProfilePath, destinationStreamMailProfile, prefixDirMailProfile)
 
-        worker1.ReportProgress(30)
+                    worker1.ReportProgress(30)
 
-        ' With IsStreamOwner set, Close also closes the FileStream, which finishes the archive and
-        ' releases the file. This must happen before the outer pass reads the file.
-        destinationStreamMailProfile.IsStreamOwner = True
-        destinationStreamMailProfile.Close()
+                    ' With IsStreamOwner set, Close also closes the FileStream, which finishes the archive and
+                    ' releases the file. This must happen before the outer pass reads the file.
+                    destinationStreamMailProfile.IsStreamOwner = True
+                    destinationStreamMailProfile.Close()
 
-        CompressFolder(_operaSharedProfilePathTemp, destinationStreamOperaSharedprofile, prefixDirOperaSharedprofile)
+                    CompressFolder(_operaSharedProfilePath, destinationStreamOperaSharedprofile, prefixDirOperaSharedprofile)
 
-        worker1.ReportProgress(50)
+                    worker1.ReportProgress(50)
 
-        destinationStreamOperaSharedprofile.IsStreamOwner = True
-        destinationStreamOperaSharedprofile.Close()
+                    destinationStreamOperaSharedprofile.IsStreamOwner = True
+                    destinationStreamOperaSharedprofile.Close()
 
-        ' This pass runs last and reads the temp folder, which by now holds the two closed inner
-        ' archives. The user's file therefore contains mail-profile.zip and browser-profile.zip
-        ' rather than the profile files themselves.
-        CompressFolder(_selectedPath, destinationStreamBrowser, prefixDirBrowser)
+                    ' This pass runs last and reads the temp folder, which by now holds the two closed inner
+                    ' archives. The user's file therefore contains mail-profile.zip and browser-profile.zip
+                    ' rather than the profile files themselves.
+                    CompressFolder(_selectedPath, destinationStreamBrowser, prefixDirBrowser)
 
-        worker1.ReportProgress(80)
-        'Delete the created files
+                    worker1.ReportProgress(80)
+                    'Delete the created files
 
-        My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
+                    My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
-        My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
+                    My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
-        worker1.ReportProgress(100)
+                    worker1.ReportProgress(100)
 
-        destinationStreamBrowser.IsStreamOwner = True
-        destinationStreamBrowser.Close()
+                    destinationStreamBrowser.IsStreamOwner = True
+                    destinationStreamBrowser.Close()
+                End Using
+            End Using
+        End Using
 
     End Sub
 
@@ -123,10 +127,11 @@ Module ProfileBackup
     Private Sub workerBackupBrowser_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
         ' Every outcome re-enables the button. Only a run that ends without cancel or error shows
-        ' the info message, and an error is not shown to the user here.
+        ' the info message, and an error shows its own message.
         If e.Cancelled = True Then
             MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
@@ -235,10 +240,12 @@ Module ProfileBackup
             worker1.ReportProgress(60)
 
         Finally
-            If performOperaProfile IsNot Nothing Then
-                performOperaProfile.IsStreamOwner = True
-                performOperaProfile.Close()
-            End If
+            For Each archive As ZipFile In {performOperaProfile, performBrowser, performMailProfile}
+                If archive IsNot Nothing Then
+                    archive.IsStreamOwner = True
+                    archive.Close()
+                End If
+            Next
             ' This runs in Finally, so 100 is reported even when an extraction throws.
             worker1.ReportProgress(100)
 
@@ -269,6 +276,7 @@ Module ProfileBackup
         If e.Cancelled = True Then
             MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()

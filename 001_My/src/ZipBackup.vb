@@ -48,28 +48,30 @@ Module ZipBackup
             Exit Sub
         Else
             worker.ReportProgress(10)
-            Dim outputFile As IO.FileStream = IO.File.Create(backupFilePath)
-            Dim zipStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(outputFile)
-            ' AddFolderToZip sets level 2 before each entry, so this level never applies to a
-            ' written entry.
-            zipStream.SetLevel(3)
-            zipStream.Password = ""
-            worker.ReportProgress(30)
-            Dim folderLength As Integer = folderPath.Length
-            Dim separatorOffset As Integer
-            If folderPath.EndsWith("\") Then
-                separatorOffset = 0
-            Else
-                separatorOffset = 1
-            End If
-            ' Example: "C:\Data" has length 7, plus 1 for the separator, giving 8, so
-            ' "C:\Data\a.txt" is stored as "a.txt". "C:\Data\" gives 8 + 0 for the same result.
-            Dim prefixLength As Integer = folderLength + separatorOffset
-            AddFolderToZip(folderPath, zipStream, prefixLength)
-            worker.ReportProgress(70)
-            ' Makes Close also close the output FileStream.
-            zipStream.IsStreamOwner = True
-            zipStream.Close()
+            ' Using closes the output file even when a source file cannot be read.
+            Using outputFile As IO.FileStream = IO.File.Create(backupFilePath)
+                Dim zipStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(outputFile)
+                ' AddFolderToZip sets level 2 before each entry, so this level never applies to a
+                ' written entry.
+                zipStream.SetLevel(3)
+                zipStream.Password = ""
+                worker.ReportProgress(30)
+                Dim folderLength As Integer = folderPath.Length
+                Dim separatorOffset As Integer
+                If folderPath.EndsWith("\") Then
+                    separatorOffset = 0
+                Else
+                    separatorOffset = 1
+                End If
+                ' Example: "C:\Data" has length 7, plus 1 for the separator, giving 8, so
+                ' "C:\Data\a.txt" is stored as "a.txt". "C:\Data\" gives 8 + 0 for the same result.
+                Dim prefixLength As Integer = folderLength + separatorOffset
+                AddFolderToZip(folderPath, zipStream, prefixLength)
+                worker.ReportProgress(70)
+                ' Makes Close also close the output FileStream.
+                zipStream.IsStreamOwner = True
+                zipStream.Close()
+            End Using
             worker.ReportProgress(100)
         End If
     End Sub
@@ -89,12 +91,13 @@ Module ZipBackup
         End If
     End Sub
     ''' <summary>
-    ''' Every outcome calls ik. Only a normal finish shows the info message.
+    ''' Every outcome calls ik. Only a normal finish shows the info message; an error shows its own.
     ''' </summary>
     Private Sub BackupWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If e.Cancelled Then
             My.Forms.MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             My.Forms.MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()
@@ -119,6 +122,8 @@ Module ZipBackup
                 'Force Check
                 If zip.ZipFileComment.ToString <> backupName AndAlso (zip.ZipFileComment.ToString <> "" And zip.ZipFileComment.ToString <> "PROVA COMMENTO") Then
                     MessageBox.Show(String.Format("You have choosed {0}, but the backup file is associated to {1}", backupName, zip.ZipFileComment.ToString))
+                    ' Nothing was restored, so the run ends as cancelled, without the info message.
+                    e.Cancel = True
                     Exit Sub
                 End If
                 worker.ReportProgress(20)
@@ -183,6 +188,7 @@ Module ZipBackup
         If e.Cancelled Then
             My.Forms.MainForm.DisableProgressbar()
         ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             My.Forms.MainForm.DisableProgressbar()
         Else
             InfoDialog.ShowInfoMessage()

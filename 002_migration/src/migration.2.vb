@@ -97,7 +97,9 @@ Public Class migration
                 End If
             Next
         Catch ex As Exception
-            StatoConversione = 7
+            ' The run stops here, so no new backup is built from a partial extraction.
+            e.Result = 7
+            Exit Sub
         Finally
             If s IsNot Nothing Then
                 ' Owning the stream makes Close also close the FileStream opened above.
@@ -112,33 +114,35 @@ Public Class migration
         Try
 
             ' An existing file at the destination is overwritten.
-            Dim fsOut As FileStream = File.Create(FileZipConversione)
-            Dim zipStream As New ZipOutputStream(fsOut)
+            ' Using closes the destination file even when repacking throws.
+            Using fsOut As FileStream = File.Create(FileZipConversione)
+                Dim zipStream As New ZipOutputStream(fsOut)
 
-            zipStream.SetLevel(3) '0-9, 9 being the highest level of compression
+                zipStream.SetLevel(3) '0-9, 9 being the highest level of compression
 
-            zipStream.Password = ""  ' optional. Null is the same as not setting.
+                zipStream.Password = ""  ' optional. Null is the same as not setting.
 
-            zipthread.ReportProgress(50)
+                zipthread.ReportProgress(50)
 
-            ' This setting will strip the leading part of the folder path in the entries, to
-            ' make the entries relative to the starting folder.
-            ' To include the full path for each entry up to the drive root, assign folderOffset = 0.
-            Dim folderOffset As Integer = Cartella_Temp_Estrazione_app.Length + (If(Cartella_Temp_Estrazione_app.EndsWith("\"), 0, 1))
-            CreateZip(Cartella_Temp_Estrazione_app, zipStream, folderOffset)
+                ' This setting will strip the leading part of the folder path in the entries, to
+                ' make the entries relative to the starting folder.
+                ' To include the full path for each entry up to the drive root, assign folderOffset = 0.
+                Dim folderOffset As Integer = Cartella_Temp_Estrazione_app.Length + (If(Cartella_Temp_Estrazione_app.EndsWith("\"), 0, 1))
+                CreateZip(Cartella_Temp_Estrazione_app, zipStream, folderOffset)
 
-            ' IMPORTANT:
-            ' Essential to tell stream it can close root stream when finished
-            zipStream.IsStreamOwner = True
+                ' IMPORTANT:
+                ' Essential to tell stream it can close root stream when finished
+                zipStream.IsStreamOwner = True
 
-            ' Closing the stream finishes it and closes the underlying file.
-            ' Essential to avoid loosing data possibly at the end of the file.
-            zipStream.Close()
+                ' Closing the stream finishes it and closes the underlying file.
+                ' Essential to avoid loosing data possibly at the end of the file.
+                zipStream.Close()
+            End Using
 
             zipthread.ReportProgress(80)
 
         Catch ex As Exception
-            StatoConversione = 8
+            e.Result = 8
             Exit Sub
         End Try
 
@@ -148,7 +152,7 @@ Public Class migration
             My.Computer.FileSystem.DeleteDirectory(CartellaTemporanea & "\" & CodiceUnivoco, FileIO.DeleteDirectoryOption.DeleteAllContents)
             zipthread.ReportProgress(100)
         Catch ex As Exception
-            StatoConversione = 9
+            e.Result = 9
         End Try
 
     End Sub
@@ -156,7 +160,8 @@ Public Class migration
     ''' <summary>
     ''' Maps progress percentages to StatoConversione: 3 extracting, 4 extracted, 5 repacking, 6
     ''' repacked, 99 done. The other codes are 1 source missing, 2 folder missing, 7 extraction
-    ''' error, 8 repack error, 9 cleanup error.
+    ''' error, 8 repack error, 9 cleanup error; EstraiRunWorkerCompleted sets those three after
+    ''' every report.
     ''' </summary>
     Public Sub EstraiProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs)
         Select Case e.ProgressPercentage
@@ -169,16 +174,20 @@ Public Class migration
     End Sub
 
     Public Sub EstraiRunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then StatoConversione = e.Result
     End Sub
 
     ''' <summary>
-    ''' Returns as soon as the worker starts; the caller polls StatoConversione for the outcome. If
-    ''' a conversion is still running, RunWorkerAsync throws and the Catch returns without setting
-    ''' any status.
+    ''' Returns as soon as the worker starts; the caller polls StatoConversione, which starts again
+    ''' from 0, for the outcome. If a conversion is still running, the call returns at once and
+    ''' leaves it and its status alone.
     ''' </summary>
     Public Sub MigrazioneBackupStessoEngine(ByVal PercorsoFileBackup As String, ByVal PercorsoDestinazione As String, ByVal NuovoCommento As String)
 
         Dim OldFolderBackup As String = ""
+
+        If backgroundThread.IsBusy Then Exit Sub
+        StatoConversione = 0
 
         FileZipConversione = PercorsoDestinazione
 
@@ -204,6 +213,7 @@ Public Class migration
 
         Catch ex As Exception
             'non salva il log
+            StatoConversione = 2
             Exit Sub
         End Try
 
@@ -299,16 +309,15 @@ Public Class migration
         Dim RndStr1() As Char = {"a", "b", "c", "d", "e", "f", "g", "h", "i", "j", "k", "l", "m", "n", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", "z"}
         Dim RndStr2() As Char = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
         Dim i As Integer
-        ' Each of the 8 positions is a letter or a digit. Num_Casuale(1, Count) returns 1..Count,
-        ' so index 0 is never picked. Index Count throws, and the Catch decrements i so that
-        ' position is drawn again.
+        ' Each of the 8 positions is a letter or a digit. Num_Casuale(0, Count - 1) returns
+        ' 0..Count - 1, so every element can be picked.
         For i = 1 To 8 Step +1
             Dim RndNum As Integer = Num_Casuale(1, 2)
             Try
                 If RndNum = 1 Then
-                    RndCode = RndCode & RndStr1(Num_Casuale(1, RndStr1.Count))
+                    RndCode = RndCode & RndStr1(Num_Casuale(0, RndStr1.Count - 1))
                 ElseIf RndNum = 2 Then
-                    RndCode = RndCode & RndStr2(Num_Casuale(1, RndStr2.Count))
+                    RndCode = RndCode & RndStr2(Num_Casuale(0, RndStr2.Count - 1))
                 End If
             Catch ex As Exception
                 i -= 1

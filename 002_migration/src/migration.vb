@@ -110,9 +110,9 @@ Public Class migration
                 Next
 
             Catch ex As Exception
-                ' This does not stop the run, so compression still runs on whatever was already
-                ' extracted.
-                StatoConversione = 7
+                ' The run stops here, so no new backup is built from a partial extraction.
+                e.Result = 7
+                Exit Sub
             Finally
                 If zipFile IsNot Nothing Then
                     zipFile.IsStreamOwner = True
@@ -123,30 +123,32 @@ Public Class migration
             worker.ReportProgress(40)
 
             Try
-                Dim fs As FileStream = File.Create(PercorsoDestinazioneMigrazione)
-                Dim s As New ZipOutputStream(fs)
-                s.SetLevel(3)   ' 0-9, 9 being the highest level of compression
+                ' Using closes the destination file even when compression throws.
+                Using fs As FileStream = File.Create(PercorsoDestinazioneMigrazione)
+                    Dim s As New ZipOutputStream(fs)
+                    s.SetLevel(3)   ' 0-9, 9 being the highest level of compression
 
-                s.Password = ""  ' optional. Null is the same as not setting.
+                    s.Password = ""  ' optional. Null is the same as not setting.
 
-                worker.ReportProgress(50)
+                    worker.ReportProgress(50)
 
-                Dim ultima_cartella As Integer = 0
+                    Dim ultima_cartella As Integer = 0
 
-                ' This is the offset that strips the folder prefix, leaving a relative entry name.
-                ' Example: "C:\T\x\" has length 7 and gives offset 7; "C:\T\x" has length 6 and
-                ' gives 7.
-                ultima_cartella = PercorsoCartellaRipristino.Length + (If(PercorsoCartellaRipristino.EndsWith("\"), 0, 1))
-                Compattare(PercorsoCartellaRipristino, s, ultima_cartella)
+                    ' This is the offset that strips the folder prefix, leaving a relative entry name.
+                    ' Example: "C:\T\x\" has length 7 and gives offset 7; "C:\T\x" has length 6 and
+                    ' gives 7.
+                    ultima_cartella = PercorsoCartellaRipristino.Length + (If(PercorsoCartellaRipristino.EndsWith("\"), 0, 1))
+                    Compattare(PercorsoCartellaRipristino, s, ultima_cartella)
 
 
-                s.IsStreamOwner = True
-                ' Makes sure we release everything
-                s.Close()
+                    s.IsStreamOwner = True
+                    ' Makes sure we release everything
+                    s.Close()
+                End Using
 
                 worker.ReportProgress(80)
             Catch ex As Exception
-                StatoConversione = 8
+                e.Result = 8
                 ' Leaving here skips the deletion step, so the extracted folder stays on disk.
                 Exit Sub
             End Try
@@ -158,12 +160,13 @@ Public Class migration
                 worker.ReportProgress(100)
 
             Catch ex As Exception
-                StatoConversione = 9
+                e.Result = 9
             End Try
         End If
     End Sub
     ''' <summary>
-    ''' Only these five percentages change the status. Any other value leaves it as it was.
+    ''' Only these five percentages change the status. Any other value leaves it as it was. An
+    ''' error code (7, 8, 9) is set by EstraiRunWorkerCompleted, which runs after every report.
     ''' </summary>
     Public Sub EstraiProgressChanged(sender As Object, e As ProgressChangedEventArgs)
         Select Case e.ProgressPercentage
@@ -182,15 +185,18 @@ Public Class migration
     End Sub
 
     Public Sub EstraiRunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then StatoConversione = e.Result
     End Sub
     ''' <summary>
-    ''' Returns as soon as the worker starts; the result arrives later through StatoConversione. If
-    ''' the worker is already busy, RunWorkerAsync throws, the Catch returns, and the status is left
-    ''' unchanged.
+    ''' Returns as soon as the worker starts; the result arrives later through StatoConversione,
+    ''' which starts again from 0. If the worker is already busy, the call returns at once and
+    ''' leaves the running conversion and its status alone.
     ''' </summary>
     Public Sub MigrazioneBackupStessoEngine(PercorsoFileBackup As String, PercorsoDestinazione As String, NuovoCommento As String)
         Dim PasswordPubblica As String = ""
 
+        If EstraiWorker.IsBusy Then Exit Sub
+        StatoConversione = 0
         PercorsoDestinazioneMigrazione = PercorsoDestinazione
         If Not My.Computer.FileSystem.FileExists(PercorsoFileBackup) Then
             StatoConversione = 1
@@ -208,6 +214,7 @@ Public Class migration
             My.Computer.FileSystem.CreateDirectory(PercorsoCartellaRipristino)
             EstraiWorker.RunWorkerAsync()
         Catch ex As Exception
+            StatoConversione = 2
             Exit Sub
         End Try
 
@@ -305,11 +312,10 @@ Public Class migration
             tC = Num_Casuale(1, 2)
             Try
                 If tC = 1 Then
-                    ' The index runs from 1 to Count, so the first array element is never picked.
-                    ' Index Count throws, and the Catch repeats the position.
-                    passBase += CStr(myCharArrayL(Num_Casuale(1, myCharArrayL.Count)))
+                    ' The index runs from 0 to Count - 1, so every array element can be picked.
+                    passBase += CStr(myCharArrayL(Num_Casuale(0, myCharArrayL.Count - 1)))
                 ElseIf tC = 2 Then
-                    passBase += CStr(myCharArrayN(Num_Casuale(1, myCharArrayN.Count)))
+                    passBase += CStr(myCharArrayN(Num_Casuale(0, myCharArrayN.Count - 1)))
                 End If
 
             Catch ex As Exception
