@@ -31,6 +31,11 @@ Friend Module Ui
         t.IsBackground = True
         t.Start()
         ready.WaitOne()
+        ' The loop ends before the test domain unloads, so that the unload cuts off no paint midway.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e)
+                                                             host.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
+                                                             t.Join(10000)
+                                                         End Sub
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)
