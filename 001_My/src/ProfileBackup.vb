@@ -42,65 +42,63 @@ Module ProfileBackup
 
         ' File.Create overwrites any file already at the chosen path.
         ' The three files are closed by Using even when a folder cannot be compressed.
-        Using fileStreamOutBrowser As System.IO.FileStream = File.Create(_selectedFile)
-            Using fileStreamOutMailProfile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip")
-                Using fileStreamOutOperaSharedprofile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip")
-                    Dim destinationStreamBrowser As New ZipOutputStream(fileStreamOutBrowser)
-                    Dim destinationStreamMailProfile As New ZipOutputStream(fileStreamOutMailProfile)
-                    Dim destinationStreamOperaSharedprofile As New ZipOutputStream(fileStreamOutOperaSharedprofile)
+        Using fileStreamOutBrowser As System.IO.FileStream = File.Create(_selectedFile),
+              fileStreamOutMailProfile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip"),
+              fileStreamOutOperaSharedprofile As System.IO.FileStream = File.Create(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip")
+            Dim destinationStreamBrowser As New ZipOutputStream(fileStreamOutBrowser)
+            Dim destinationStreamMailProfile As New ZipOutputStream(fileStreamOutMailProfile)
+            Dim destinationStreamOperaSharedprofile As New ZipOutputStream(fileStreamOutOperaSharedprofile)
 
-                    ' Level 3 on the 0 to 9 scale trades compression ratio for speed.
-                    destinationStreamBrowser.SetLevel(3)
-                    destinationStreamMailProfile.SetLevel(3)
-                    destinationStreamOperaSharedprofile.SetLevel(3)
+            ' Level 3 on the 0 to 9 scale trades compression ratio for speed.
+            destinationStreamBrowser.SetLevel(3)
+            destinationStreamMailProfile.SetLevel(3)
+            destinationStreamOperaSharedprofile.SetLevel(3)
 
-                    destinationStreamBrowser.Password = ""
-                    destinationStreamMailProfile.Password = ""
-                    destinationStreamOperaSharedprofile.Password = ""
+            destinationStreamBrowser.Password = ""
+            destinationStreamMailProfile.Password = ""
+            destinationStreamOperaSharedprofile.Password = ""
 
-                    ' This is the number of characters to cut from each full path to get the entry name,
-                    ' including the separator. For "C:\data" the offset is 8, so "C:\data\a\b.txt" becomes
-                    ' "a\b.txt". A path already ending in "\" gets no extra character.
-                    Dim prefixDirBrowser As Integer = _selectedPath.Length + If(_selectedPath.EndsWith("\"), 0, 1)
-                    Dim prefixDirMailProfile As Integer = _operaProfilePath.Length + If(_operaProfilePath.EndsWith("\"), 0, 1)
-                    Dim prefixDirOperaSharedprofile As Integer = _operaSharedProfilePath.Length + If(_operaSharedProfilePath.EndsWith("\"), 0, 1)
+            ' This is the number of characters to cut from each full path to get the entry name,
+            ' including the separator. For "C:\data" the offset is 8, so "C:\data\a\b.txt" becomes
+            ' "a\b.txt". A path already ending in "\" gets no extra character.
+            Dim prefixDirBrowser As Integer = _selectedPath.Length + If(_selectedPath.EndsWith("\"), 0, 1)
+            Dim prefixDirMailProfile As Integer = _operaProfilePath.Length + If(_operaProfilePath.EndsWith("\"), 0, 1)
+            Dim prefixDirOperaSharedprofile As Integer = _operaSharedProfilePath.Length + If(_operaSharedProfilePath.EndsWith("\"), 0, 1)
 
-                    worker1.ReportProgress(15)
+            worker1.ReportProgress(15)
 
-                    CompressFolder(_operaProfilePath, destinationStreamMailProfile, prefixDirMailProfile)
+            CompressFolder(_operaProfilePath, destinationStreamMailProfile, prefixDirMailProfile)
 
-                    worker1.ReportProgress(30)
+            worker1.ReportProgress(30)
 
-                    ' With IsStreamOwner set, Close also closes the FileStream, which finishes the archive and
-                    ' releases the file. This must happen before the outer pass reads the file.
-                    destinationStreamMailProfile.IsStreamOwner = True
-                    destinationStreamMailProfile.Close()
+            ' With IsStreamOwner set, Close also closes the FileStream, which finishes the archive and
+            ' releases the file. This must happen before the outer pass reads the file.
+            destinationStreamMailProfile.IsStreamOwner = True
+            destinationStreamMailProfile.Close()
 
-                    CompressFolder(_operaSharedProfilePath, destinationStreamOperaSharedprofile, prefixDirOperaSharedprofile)
+            CompressFolder(_operaSharedProfilePath, destinationStreamOperaSharedprofile, prefixDirOperaSharedprofile)
 
-                    worker1.ReportProgress(50)
+            worker1.ReportProgress(50)
 
-                    destinationStreamOperaSharedprofile.IsStreamOwner = True
-                    destinationStreamOperaSharedprofile.Close()
+            destinationStreamOperaSharedprofile.IsStreamOwner = True
+            destinationStreamOperaSharedprofile.Close()
 
-                    ' This pass runs last and reads the temp folder, which by now holds the two closed inner
-                    ' archives. The user's file therefore contains mail-profile.zip and browser-profile.zip
-                    ' rather than the profile files themselves.
-                    CompressFolder(_selectedPath, destinationStreamBrowser, prefixDirBrowser)
+            ' This pass runs last and reads the temp folder, which by now holds the two closed inner
+            ' archives. The user's file therefore contains mail-profile.zip and browser-profile.zip
+            ' rather than the profile files themselves.
+            CompressFolder(_selectedPath, destinationStreamBrowser, prefixDirBrowser)
 
-                    worker1.ReportProgress(80)
-                    'Delete the created files
+            worker1.ReportProgress(80)
+            'Delete the created files
 
-                    My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
+            My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
-                    My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
+            My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
-                    worker1.ReportProgress(100)
+            worker1.ReportProgress(100)
 
-                    destinationStreamBrowser.IsStreamOwner = True
-                    destinationStreamBrowser.Close()
-                End Using
-            End Using
+            destinationStreamBrowser.IsStreamOwner = True
+            destinationStreamBrowser.Close()
         End Using
 
     End Sub
