@@ -28,9 +28,9 @@ Public NotInheritable Class AboutForm
         Dim valorepath As String = CStr(My.Computer.Registry.GetValue(UiText.LanguageRegistryKey(), UiText.LanguageRegistryValue(), UiText.LanguageRegistryDefault()))
         ' Any other registry value, including a missing one, gets the other text.
         If valorepath = UiText.ChangelogLanguageValue() Then
-            ChangelogTextBox.Text = LocalizedResources.Description
+            ChangelogTextBox.Text = LocalizedResources.ChangelogTranslated
         Else
-            ChangelogTextBox.Text = LocalizedResources.Title
+            ChangelogTextBox.Text = LocalizedResources.Changelog
         End If
 
         ' Puts the caret at the start with nothing selected, so the text does not open

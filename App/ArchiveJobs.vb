@@ -171,7 +171,7 @@ Module ArchiveJobs
         ' before any dialog opens.
         For i = 0 To processes.Length - 1
             If ZipBackup.HasProcessName(processes(i), processName) Then
-                MessageBox.Show(LocalizedText.UiText22 + " " + fileName + " " + LocalizedText.UiText23)
+                MessageBox.Show(LocalizedText.CloseProgramPrefix + " " + fileName + " " + LocalizedText.CloseProgramSuffix)
                 Exit Sub
             End If
         Next i
@@ -205,7 +205,7 @@ Module ArchiveJobs
             End If
             Exit Sub
         Else
-            MessageBox.Show(LocalizedText.UiText24, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.ProgramFolderNotFoundText, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

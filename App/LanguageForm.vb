@@ -247,7 +247,7 @@ Partial Public NotInheritable Class LanguageForm
 
             ' Any failure while saving or loading the flag ends up here, and the reload below
             ' still runs.
-            MessageBox.Show(LocalizedText.UiText29)
+            MessageBox.Show(LocalizedText.LanguageErrorText)
 
         End Try
 
@@ -261,7 +261,7 @@ Partial Public NotInheritable Class LanguageForm
     Private Sub linkblack_sitoweb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.Click
 
         ' The address opened comes from the localized text, not from the label's own text.
-        System.Diagnostics.Process.Start(LocalizedText.UiText18)
+        System.Diagnostics.Process.Start(LocalizedText.WebsiteAddress)
 
     End Sub
 

@@ -57,7 +57,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized string.
     '''</summary>
-    Friend ReadOnly Property Title() As String
+    Friend ReadOnly Property Changelog() As String
         Get
             Return ResourceManager.GetString(UiText.xk(), resourceCulture)
         End Get
@@ -66,7 +66,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized string.
     '''</summary>
-    Friend ReadOnly Property Description() As String
+    Friend ReadOnly Property ChangelogTranslated() As String
         Get
             Return ResourceManager.GetString(UiText.xl(), resourceCulture)
         End Get
@@ -135,7 +135,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend ReadOnly Property Thumbnail() As System.Drawing.Bitmap
+    Friend ReadOnly Property Progress25() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject(UiText.xs(), resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -145,7 +145,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend ReadOnly Property Footer() As System.Drawing.Bitmap
+    Friend ReadOnly Property Progress50() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject(UiText.xt(), resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -155,7 +155,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend ReadOnly Property Watermark() As System.Drawing.Bitmap
+    Friend ReadOnly Property Progress75() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject(UiText.xu(), resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -165,7 +165,7 @@ Friend Module LocalizedResources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend ReadOnly Property Placeholder() As System.Drawing.Bitmap
+    Friend ReadOnly Property Progress100() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject(UiText.xv(), resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)

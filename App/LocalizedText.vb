@@ -8,57 +8,57 @@ Module LocalizedText
     Public UpdateText As String  'Update
     Public MenuWebsiteText As String  'Menu Website
     Public IntroText As String  'Text 1
-    Public UiText01 As String
-    Public UiText02 As String
-    Public UiText03 As String
-    Public UiText04 As String
+    Public ProgramLabelText As String
+    Public BackupToFileText As String
+    Public RestoreFromFileText As String
+    Public StartText As String
     Public UiText05 As String
     Public InfoMessage As String
     Public UiText07 As String
-    Public UiText08 As String
-    Public UiText09 As String
-    Public UiText10 As String
-    Public UiText11 As String
-    Public UiText12 As String
-    Public UiText13 As String
-    Public UiText14 As String
-    Public UiText15 As String
-    Public UiText16 As String
-    Public UiText17 As String
-    Public UiText18 As String
-    Public UiText19 As String
-    Public NetworkErrorCaption As String
+    Public MigrationText As String
+    Public MenuOtherText As String
+    Public AboutTitleText As String
+    Public LanguageLabelText As String
+    Public TranslatedByLabelText As String
+    Public TranslationVersionLabelText As String
+    Public WebsiteLabelText As String
+    Public LanguageNameText As String
+    Public TranslatorText As String
+    Public TranslationVersionText As String
+    Public WebsiteAddress As String
+    Public AboutFooterText As String
+    Public ErrorCaption As String
     Public UiText21 As String
-    Public UiText22 As String
-    Public UiText23 As String
-    Public UiText24 As String
+    Public CloseProgramPrefix As String
+    Public CloseProgramSuffix As String
+    Public ProgramFolderNotFoundText As String
     Public UiText25 As String
     Public UiText26 As String
     Public NetworkErrorMessage As String
     Public InfoCaption As String
-    Public UiText29 As String
-    Public UiText30 As String
+    Public LanguageErrorText As String
+    Public SetLanguageText As String
     Public LanguageDisplayName As String  'Langages
-    Public UiText32 As String
-    Public UiText33 As String
-    Public UiText34 As String
-    Public UiText35 As String
-    Public UiText36 As String
-    Public UiText37 As String
-    Public UiText38 As String
-    Public UiText39 As String
-    Public UiText40 As String
-    Public UiText41 As String
-    Public UiText42 As String
-    Public UiText43 As String
-    Public UiText44 As String
-    Public UiText45 As String
-    Public UiText46 As String
-    Public UiText47 As String
-    Public UiText48 As String
-    Public UiText49 As String
+    Public UpdateIntroText As String
+    Public CurrentVersionText As String
+    Public LatestVersionText As String
+    Public ModuleCreatorText As String
+    Public ModuleDataText As String
+    Public SoftwareNameText As String
+    Public FileNameText As String
+    Public FolderText As String
+    Public AuthorInfoText As String
+    Public AuthorText As String
+    Public ModuleVersionText As String
+    Public BrowseText As String
+    Public CreateText As String
+    Public SoftwareNameTooShortText As String
+    Public FolderTooShortText As String
+    Public HelpText As String
+    Public ModuleCreatedText As String
+    Public ReportText As String
     Public UiText50 As String
-    Public UiText51 As String
+    Public CancelText As String
     Public UiText52 As String
     Public UiText53 As String
     Public UiText54 As String
@@ -196,59 +196,59 @@ Module LocalizedText
         MenuWebsiteText = xmlDoc.GetElementsByTagName("menu_website").Item(0).InnerText
         IntroText = xmlDoc.GetElementsByTagName("text_1").Item(0).InnerText
 
-        UiText01 = xmlDoc.GetElementsByTagName(UiText.ahv()).Item(0).InnerText
-        UiText02 = xmlDoc.GetElementsByTagName(UiText.ags()).Item(0).InnerText
-        UiText03 = xmlDoc.GetElementsByTagName(UiText.ahw()).Item(0).InnerText
-        UiText04 = xmlDoc.GetElementsByTagName(UiText.ahx()).Item(0).InnerText
+        ProgramLabelText = xmlDoc.GetElementsByTagName(UiText.ahv()).Item(0).InnerText
+        BackupToFileText = xmlDoc.GetElementsByTagName(UiText.ags()).Item(0).InnerText
+        RestoreFromFileText = xmlDoc.GetElementsByTagName(UiText.ahw()).Item(0).InnerText
+        StartText = xmlDoc.GetElementsByTagName(UiText.ahx()).Item(0).InnerText
         UiText05 = xmlDoc.GetElementsByTagName(UiText.ahy()).Item(0).InnerText
         InfoMessage = xmlDoc.GetElementsByTagName(UiText.ahz()).Item(0).InnerText
         UiText07 = xmlDoc.GetElementsByTagName(UiText.aia()).Item(0).InnerText
-        UiText08 = xmlDoc.GetElementsByTagName(UiText.aib()).Item(0).InnerText
-        UiText09 = xmlDoc.GetElementsByTagName(UiText.aic()).Item(0).InnerText
-        UiText10 = xmlDoc.GetElementsByTagName(UiText.aid()).Item(0).InnerText
-        UiText11 = xmlDoc.GetElementsByTagName(UiText.aie()).Item(0).InnerText
-        UiText12 = xmlDoc.GetElementsByTagName(UiText.aif()).Item(0).InnerText
-        UiText13 = xmlDoc.GetElementsByTagName(UiText.aig()).Item(0).InnerText
-        UiText14 = xmlDoc.GetElementsByTagName(UiText.aih()).Item(0).InnerText
-        UiText15 = xmlDoc.GetElementsByTagName(UiText.aez()).Item(0).InnerText
-        UiText16 = xmlDoc.GetElementsByTagName(UiText.aii()).Item(0).InnerText
-        UiText17 = xmlDoc.GetElementsByTagName(UiText.aij()).Item(0).InnerText
-        UiText18 = xmlDoc.GetElementsByTagName(UiText.aik()).Item(0).InnerText
-        UiText19 = xmlDoc.GetElementsByTagName(UiText.ail()).Item(0).InnerText
-        NetworkErrorCaption = xmlDoc.GetElementsByTagName(UiText.aim()).Item(0).InnerText
+        MigrationText = xmlDoc.GetElementsByTagName(UiText.aib()).Item(0).InnerText
+        MenuOtherText = xmlDoc.GetElementsByTagName(UiText.aic()).Item(0).InnerText
+        AboutTitleText = xmlDoc.GetElementsByTagName(UiText.aid()).Item(0).InnerText
+        LanguageLabelText = xmlDoc.GetElementsByTagName(UiText.aie()).Item(0).InnerText
+        TranslatedByLabelText = xmlDoc.GetElementsByTagName(UiText.aif()).Item(0).InnerText
+        TranslationVersionLabelText = xmlDoc.GetElementsByTagName(UiText.aig()).Item(0).InnerText
+        WebsiteLabelText = xmlDoc.GetElementsByTagName(UiText.aih()).Item(0).InnerText
+        LanguageNameText = xmlDoc.GetElementsByTagName(UiText.aez()).Item(0).InnerText
+        TranslatorText = xmlDoc.GetElementsByTagName(UiText.aii()).Item(0).InnerText
+        TranslationVersionText = xmlDoc.GetElementsByTagName(UiText.aij()).Item(0).InnerText
+        WebsiteAddress = xmlDoc.GetElementsByTagName(UiText.aik()).Item(0).InnerText
+        AboutFooterText = xmlDoc.GetElementsByTagName(UiText.ail()).Item(0).InnerText
+        ErrorCaption = xmlDoc.GetElementsByTagName(UiText.aim()).Item(0).InnerText
         UiText26 = xmlDoc.GetElementsByTagName(UiText.ain()).Item(0).InnerText
         UiText21 = xmlDoc.GetElementsByTagName(UiText.aio()).Item(0).InnerText
-        UiText22 = xmlDoc.GetElementsByTagName(UiText.aip()).Item(0).InnerText
-        UiText23 = xmlDoc.GetElementsByTagName(UiText.aiq()).Item(0).InnerText
-        UiText24 = xmlDoc.GetElementsByTagName(UiText.air()).Item(0).InnerText
+        CloseProgramPrefix = xmlDoc.GetElementsByTagName(UiText.aip()).Item(0).InnerText
+        CloseProgramSuffix = xmlDoc.GetElementsByTagName(UiText.aiq()).Item(0).InnerText
+        ProgramFolderNotFoundText = xmlDoc.GetElementsByTagName(UiText.air()).Item(0).InnerText
         UiText25 = xmlDoc.GetElementsByTagName(UiText.ais()).Item(0).InnerText
         NetworkErrorMessage = xmlDoc.GetElementsByTagName(UiText.ait()).Item(0).InnerText
         InfoCaption = xmlDoc.GetElementsByTagName(UiText.aiu()).Item(0).InnerText
-        UiText29 = String.Format(xmlDoc.GetElementsByTagName(UiText.aiv()).Item(0).InnerText, ProgramInfo.ProductVersion)
-        UiText30 = xmlDoc.GetElementsByTagName(UiText.aiw()).Item(0).InnerText
-        UiText32 = xmlDoc.GetElementsByTagName(UiText.aix()).Item(0).InnerText
-        UiText33 = xmlDoc.GetElementsByTagName(UiText.aiy()).Item(0).InnerText
-        UiText34 = xmlDoc.GetElementsByTagName(UiText.aiz()).Item(0).InnerText
-        UiText35 = xmlDoc.GetElementsByTagName(UiText.aja()).Item(0).InnerText
-        UiText36 = xmlDoc.GetElementsByTagName(UiText.ajb()).Item(0).InnerText
-        UiText37 = xmlDoc.GetElementsByTagName(UiText.ajc()).Item(0).InnerText
-        UiText38 = xmlDoc.GetElementsByTagName(UiText.ajd()).Item(0).InnerText
-        UiText39 = xmlDoc.GetElementsByTagName(UiText.aje()).Item(0).InnerText
-        UiText40 = xmlDoc.GetElementsByTagName(UiText.ajf()).Item(0).InnerText
-        UiText41 = xmlDoc.GetElementsByTagName(UiText.ajg()).Item(0).InnerText
-        UiText42 = xmlDoc.GetElementsByTagName(UiText.ajh()).Item(0).InnerText
-        UiText43 = xmlDoc.GetElementsByTagName(UiText.aji()).Item(0).InnerText
-        UiText44 = xmlDoc.GetElementsByTagName(UiText.ajj()).Item(0).InnerText
-        UiText45 = xmlDoc.GetElementsByTagName(UiText.ajk()).Item(0).InnerText
-        UiText46 = xmlDoc.GetElementsByTagName(UiText.ajl()).Item(0).InnerText
+        LanguageErrorText = String.Format(xmlDoc.GetElementsByTagName(UiText.aiv()).Item(0).InnerText, ProgramInfo.ProductVersion)
+        SetLanguageText = xmlDoc.GetElementsByTagName(UiText.aiw()).Item(0).InnerText
+        UpdateIntroText = xmlDoc.GetElementsByTagName(UiText.aix()).Item(0).InnerText
+        CurrentVersionText = xmlDoc.GetElementsByTagName(UiText.aiy()).Item(0).InnerText
+        LatestVersionText = xmlDoc.GetElementsByTagName(UiText.aiz()).Item(0).InnerText
+        ModuleCreatorText = xmlDoc.GetElementsByTagName(UiText.aja()).Item(0).InnerText
+        ModuleDataText = xmlDoc.GetElementsByTagName(UiText.ajb()).Item(0).InnerText
+        SoftwareNameText = xmlDoc.GetElementsByTagName(UiText.ajc()).Item(0).InnerText
+        FileNameText = xmlDoc.GetElementsByTagName(UiText.ajd()).Item(0).InnerText
+        FolderText = xmlDoc.GetElementsByTagName(UiText.aje()).Item(0).InnerText
+        AuthorInfoText = xmlDoc.GetElementsByTagName(UiText.ajf()).Item(0).InnerText
+        AuthorText = xmlDoc.GetElementsByTagName(UiText.ajg()).Item(0).InnerText
+        ModuleVersionText = xmlDoc.GetElementsByTagName(UiText.ajh()).Item(0).InnerText
+        BrowseText = xmlDoc.GetElementsByTagName(UiText.aji()).Item(0).InnerText
+        CreateText = xmlDoc.GetElementsByTagName(UiText.ajj()).Item(0).InnerText
+        SoftwareNameTooShortText = xmlDoc.GetElementsByTagName(UiText.ajk()).Item(0).InnerText
+        FolderTooShortText = xmlDoc.GetElementsByTagName(UiText.ajl()).Item(0).InnerText
 
         'PopUp
 
-        UiText47 = xmlDoc.GetElementsByTagName(UiText.ajm()).Item(0).InnerText
-        UiText48 = String.Format(xmlDoc.GetElementsByTagName(UiText.ajn()).Item(0).InnerText, ProgramInfo.ProductVersion)
-        UiText49 = xmlDoc.GetElementsByTagName(UiText.ajo()).Item(0).InnerText
+        HelpText = xmlDoc.GetElementsByTagName(UiText.ajm()).Item(0).InnerText
+        ModuleCreatedText = String.Format(xmlDoc.GetElementsByTagName(UiText.ajn()).Item(0).InnerText, ProgramInfo.ProductVersion)
+        ReportText = xmlDoc.GetElementsByTagName(UiText.ajo()).Item(0).InnerText
         UiText50 = xmlDoc.GetElementsByTagName(UiText.ajp()).Item(1).InnerText
-        UiText51 = xmlDoc.GetElementsByTagName(UiText.ajq()).Item(0).InnerText
+        CancelText = xmlDoc.GetElementsByTagName(UiText.ajq()).Item(0).InnerText
         UiText52 = xmlDoc.GetElementsByTagName(UiText.ajr()).Item(0).InnerText
         UiText53 = xmlDoc.GetElementsByTagName(UiText.ajs()).Item(0).InnerText
         UiText54 = xmlDoc.GetElementsByTagName(UiText.ajt()).Item(0).InnerText

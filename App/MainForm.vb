@@ -122,7 +122,7 @@ Public Class MainForm
     End Sub
 
     Private Sub WebsiteMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebsiteMenuItem.Click
-        Process.Start(LocalizedText.UiText18)
+        Process.Start(LocalizedText.WebsiteAddress)
     End Sub
 
     Private Sub ExitMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitMenuItem.Click

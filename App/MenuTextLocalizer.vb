@@ -11,7 +11,7 @@ Module MenuTextLocalizer
 
         My.Forms.LanguageForm.lblLingua.Text = LocalizedText.MenuLanguageText & ":"
 
-        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.UiText30
+        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.SetLanguageText
 
         ' This selects the entry whose value equals the current language's display name, so the
         ' list must hold that exact string.
@@ -24,7 +24,7 @@ Module MenuTextLocalizer
         My.Forms.MainForm.LanguageMenuItem.Text = LocalizedText.MenuLanguageText & _
             UiText.MenuItemSuffix()
 
-        My.Forms.MainForm.ReportMenuItem.Text = LocalizedText.UiText49 & _
+        My.Forms.MainForm.ReportMenuItem.Text = LocalizedText.ReportText & _
             UiText.MenuItemSuffix()
 
         My.Forms.MainForm.ExitMenuItem.Text = LocalizedText.MenuExitText
@@ -36,24 +36,24 @@ Module MenuTextLocalizer
 
         My.Forms.MainForm.IntroLabel.Text = LocalizedText.IntroText
 
-        My.Forms.MainForm.Label1.Text = LocalizedText.UiText01
+        My.Forms.MainForm.Label1.Text = LocalizedText.ProgramLabelText
 
-        My.Forms.MainForm.Label2.Text = LocalizedText.UiText02
+        My.Forms.MainForm.Label2.Text = LocalizedText.BackupToFileText
 
-        My.Forms.MainForm.Label3.Text = LocalizedText.UiText03
+        My.Forms.MainForm.Label3.Text = LocalizedText.RestoreFromFileText
 
         With My.Forms.MainForm.StartButton
 
-            .Text = LocalizedText.UiText04
+            .Text = LocalizedText.StartText
 
         End With
 
         My.Forms.MainForm.Label4.Text = LocalizedText.UiText07
 
-        My.Forms.MainForm.MigrationMenuItem.Text = LocalizedText.UiText08 & _
+        My.Forms.MainForm.MigrationMenuItem.Text = LocalizedText.MigrationText & _
             UiText.MenuItemSuffix()
 
-        My.Forms.MainForm.OtherMenuItem.Text = LocalizedText.UiText09 & _
+        My.Forms.MainForm.OtherMenuItem.Text = LocalizedText.MenuOtherText & _
             UiText.MenuItemSuffix()
 
         My.Forms.MainForm.InfoMenuItem.Text = LocalizedText.MenuInfoText & _
@@ -64,21 +64,21 @@ Module MenuTextLocalizer
         My.Forms.UpdateForm.Text = LocalizedText.UpdateText & _
         UiText.TitleSeparator() & ProgramInfo.ProductVersion
 
-        My.Forms.UpdateForm.Label1.Text = LocalizedText.UiText32
+        My.Forms.UpdateForm.Label1.Text = LocalizedText.UpdateIntroText
 
-        My.Forms.UpdateForm.Label2.Text = LocalizedText.UiText33
+        My.Forms.UpdateForm.Label2.Text = LocalizedText.CurrentVersionText
 
-        My.Forms.UpdateForm.Label3.Text = LocalizedText.UiText34
+        My.Forms.UpdateForm.Label3.Text = LocalizedText.LatestVersionText
 
 
-        My.Forms.AboutForm.Text = LocalizedText.UiText10 & _
+        My.Forms.AboutForm.Text = LocalizedText.AboutTitleText & _
         UiText.TitleSeparator() & ProgramInfo.ProductVersion
 
         My.Forms.AboutForm.VersionLabel.Text = _
         UiText.VersionPrefix() & ProgramInfo.ProductName
 
         My.Forms.AboutForm.FooterLabel.Text = _
-        LocalizedText.UiText19 & ":"
+        LocalizedText.AboutFooterText & ":"
 
 
         ' The form keeps this title, with the version appended, because it replaces the plain
@@ -87,72 +87,72 @@ Module MenuTextLocalizer
 
         My.Forms.LanguageForm.lblLingua.Text = LocalizedText.MenuLanguageText & ":"
 
-        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.UiText30
+        My.Forms.LanguageForm.button_imposta_lingua.Text = LocalizedText.SetLanguageText
 
         My.Forms.LanguageForm.combo_scelta_lingua.SelectedItem = LocalizedText.LanguageDisplayName
 
-        My.Forms.LanguageForm.label_lingua.Text = LocalizedText.UiText11 & " " & _
-        LocalizedText.UiText15
+        My.Forms.LanguageForm.label_lingua.Text = LocalizedText.LanguageLabelText & " " & _
+        LocalizedText.LanguageNameText
 
-        My.Forms.LanguageForm.label_tradotto.Text = LocalizedText.UiText12 & " " & _
-        LocalizedText.UiText16
+        My.Forms.LanguageForm.label_tradotto.Text = LocalizedText.TranslatedByLabelText & " " & _
+        LocalizedText.TranslatorText
 
-        My.Forms.LanguageForm.label_versione.Text = LocalizedText.UiText13 & " " & _
-        LocalizedText.UiText17
+        My.Forms.LanguageForm.label_versione.Text = LocalizedText.TranslationVersionLabelText & " " & _
+        LocalizedText.TranslationVersionText
 
-        My.Forms.LanguageForm.label_sitoweb.Text = LocalizedText.UiText14 & " " & _
-        LocalizedText.UiText18
+        My.Forms.LanguageForm.label_sitoweb.Text = LocalizedText.WebsiteLabelText & " " & _
+        LocalizedText.WebsiteAddress
 
         ' The "..." is fixed and is not taken from the language texts.
-        My.Forms.MainForm.BackupMenuItem.Text = LocalizedText.UiText35 & "..."
+        My.Forms.MainForm.BackupMenuItem.Text = LocalizedText.ModuleCreatorText & "..."
 
 
         My.Forms.UpdateForm.CheckButton.Text = LocalizedText.CheckText
 
 
-        ' UiText35 is also the backup menu item's text, so the menu caption and this title stay in
-        ' step.
-        My.Forms.ModuleCreatorForm.Text = LocalizedText.UiText35 & " - " & ProgramInfo.ProductVersion
+        ' ModuleCreatorText is also the backup menu item's text, so the menu caption and this title
+        ' stay in step.
+        My.Forms.ModuleCreatorForm.Text = LocalizedText.ModuleCreatorText & " - " & ProgramInfo.ProductVersion
 
-        My.Forms.ModuleCreatorForm.lblInserisciDati.Text = LocalizedText.UiText36
+        My.Forms.ModuleCreatorForm.lblInserisciDati.Text = LocalizedText.ModuleDataText
 
-        My.Forms.ModuleCreatorForm.lbl_software_name.Text = LocalizedText.UiText37
+        My.Forms.ModuleCreatorForm.lbl_software_name.Text = LocalizedText.SoftwareNameText
 
-        My.Forms.ModuleCreatorForm.lbl_nome_file.Text = LocalizedText.UiText38
+        My.Forms.ModuleCreatorForm.lbl_nome_file.Text = LocalizedText.FileNameText
 
-        My.Forms.ModuleCreatorForm.lbl_folder.Text = LocalizedText.UiText39
+        My.Forms.ModuleCreatorForm.lbl_folder.Text = LocalizedText.FolderText
 
-        ' Label5 and Label6 both take UiText43, so changing that text changes both labels.
-        My.Forms.ModuleCreatorForm.btn_sfoglia_nome.Text = LocalizedText.UiText43
+        ' Both browse buttons take BrowseText, so changing that text changes both.
+        My.Forms.ModuleCreatorForm.btn_sfoglia_nome.Text = LocalizedText.BrowseText
 
-        My.Forms.ModuleCreatorForm.btn_sfoglia_folder.Text = LocalizedText.UiText43
+        My.Forms.ModuleCreatorForm.btn_sfoglia_folder.Text = LocalizedText.BrowseText
 
-        My.Forms.ModuleCreatorForm.lblInformazioniAutore.Text = LocalizedText.UiText40
+        My.Forms.ModuleCreatorForm.lblInformazioniAutore.Text = LocalizedText.AuthorInfoText
 
-        My.Forms.ModuleCreatorForm.lbl_autore.Text = LocalizedText.UiText41
+        My.Forms.ModuleCreatorForm.lbl_autore.Text = LocalizedText.AuthorText
 
         My.Forms.ModuleCreatorForm.lbl_sitoweb.Text = LocalizedText.MenuWebsiteText & ":"
 
-        My.Forms.ModuleCreatorForm.lbl_Versione.Text = LocalizedText.UiText42
+        My.Forms.ModuleCreatorForm.lbl_Versione.Text = LocalizedText.ModuleVersionText
 
-        My.Forms.ModuleCreatorForm.btn_crea_modulo.Text = LocalizedText.UiText44
+        My.Forms.ModuleCreatorForm.btn_crea_modulo.Text = LocalizedText.CreateText
 
-        My.Forms.ModuleCreatorForm.btnAiuto.Text = LocalizedText.UiText47
+        My.Forms.ModuleCreatorForm.btnAiuto.Text = LocalizedText.HelpText
 
-        My.Forms.ModuleCreatorForm.btn_Annulla.Text = LocalizedText.UiText51
+        My.Forms.ModuleCreatorForm.btn_Annulla.Text = LocalizedText.CancelText
 
 
-        ' UiText49 also names the report menu item. The report labels below share texts in pairs
+        ' ReportText also names the report menu item. The report labels below share texts in pairs
         ' as well.
-        My.Forms.ReportSection.Text = LocalizedText.UiText49 & " - " & ProgramInfo.ProductVersion
+        My.Forms.ReportSection.Text = LocalizedText.ReportText & " - " & ProgramInfo.ProductVersion
 
         My.Forms.ReportSection.Label1.Text = LocalizedText.UiText50
 
         My.Forms.ReportSection.Label2.Text = LocalizedText.UiText50
 
-        My.Forms.ReportSection.Label3.Text = LocalizedText.UiText51
+        My.Forms.ReportSection.Label3.Text = LocalizedText.CancelText
 
-        My.Forms.ReportSection.Label4.Text = LocalizedText.UiText51
+        My.Forms.ReportSection.Label4.Text = LocalizedText.CancelText
 
         My.Forms.ReportSection.Label5.Text = LocalizedText.UiText52
 
@@ -179,7 +179,7 @@ Module MenuTextLocalizer
         My.Forms.SoftwareOptimizerForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.OptimizeText
 
 
-        My.Forms.MigrationForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.UiText08
+        My.Forms.MigrationForm.Text = ProgramInfo.ProductVersion & " - " & LocalizedText.MigrationText
 
         My.Forms.MigrationForm.lblMigrazioneOrigine.Text = LocalizedText.SourceSoftwareText & ":"
 
@@ -189,7 +189,7 @@ Module MenuTextLocalizer
 
         My.Forms.MigrationForm.lblMigrazioneDestinazioneFile.Text = LocalizedText.FileText & ":"
 
-        My.Forms.MigrationForm.btnAvvia.Text = LocalizedText.UiText04
+        My.Forms.MigrationForm.btnAvvia.Text = LocalizedText.StartText
 
     End Sub
 

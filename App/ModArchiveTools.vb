@@ -55,15 +55,15 @@ Module ModArchiveTools
     Private Sub asyncWorkerStartCompressFolder_ProgressChanged(ByVal sender As Object,
         ByVal e As ProgressChangedEventArgs)
         ' The ranges are exclusive at the low end, so a report of 10 changes nothing. During
-        ' compress, 30 gives Footer, 70 gives Watermark and 100 gives Placeholder.
+        ' compress, 30 gives Progress50, 70 gives Progress75 and 100 gives Progress100.
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress25
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress50
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress75
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
     End Sub
 
@@ -189,16 +189,16 @@ Module ModArchiveTools
     End Sub
 
     Private Sub asyncWorkerStartExtractFolder_ProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs)
-        ' During extract, 20 gives Thumbnail, 40 gives Footer, 60 gives Watermark and 100 gives
-        ' Placeholder.
+        ' During extract, 20 gives Progress25, 40 gives Progress50, 60 gives Progress75 and 100
+        ' gives Progress100.
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress25
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress50
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress75
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
     End Sub
 
@@ -284,7 +284,7 @@ Module ModArchiveTools
         ' The comparison is case-insensitive.
         For index = 0 To processes.Length - 1
             If ZipBackup.HasProcessName(processes(index), processName) Then
-                MessageBox.Show(LocalizedText.UiText22 & " " & fileName & " " & LocalizedText.UiText23)
+                MessageBox.Show(LocalizedText.CloseProgramPrefix & " " & fileName & " " & LocalizedText.CloseProgramSuffix)
                 Return
             End If
         Next
@@ -320,7 +320,7 @@ Module ModArchiveTools
                 End Try
             End If
         Else
-            MessageBox.Show(LocalizedText.UiText24, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(LocalizedText.ProgramFolderNotFoundText, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End If
     End Sub
 #End Region

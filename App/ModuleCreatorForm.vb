@@ -4,11 +4,11 @@ Public Class ModuleCreatorForm
         ' Names and folders under 3 characters stop here and nothing is written; the file name is
         ' never checked.
         If txt_nome_software.Text.Length < 3 Then
-            MessageBox.Show(LocalizedText.UiText45, LocalizedText.NetworkErrorCaption)
+            MessageBox.Show(LocalizedText.SoftwareNameTooShortText, LocalizedText.ErrorCaption)
             Return
         End If
         If txt_cartella.Text.Length < 3 Then
-            MessageBox.Show(LocalizedText.UiText46, LocalizedText.NetworkErrorCaption)
+            MessageBox.Show(LocalizedText.FolderTooShortText, LocalizedText.ErrorCaption)
             Return
         End If
         ' The converted folder is written back into the box before the save dialog opens, so it
@@ -24,7 +24,7 @@ Public Class ModuleCreatorForm
             t.WriteIniString(Save_NewModule.FileName, "Module Info", "Software", txt_nome_software.Text, False)
             t.WriteIniString(Save_NewModule.FileName, "Module Info", "FileName", txt_nome_file.Text, False)
             t.WriteIniString(Save_NewModule.FileName, "Module Info", "Folder", txt_cartella.Text, False)
-            MessageBox.Show(LocalizedText.UiText48, "", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show(LocalizedText.ModuleCreatedText, "", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
             Return
         End If

@@ -105,19 +105,19 @@ Module ProfileBackup
 
     Private Sub workerBackupBrowser_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
 
-        ' Values of 10 or less leave the image unchanged. Backup reports 15 (Thumbnail), then 30
-        ' and 50 (Footer), then 80 and 100 (Placeholder), so it never shows Watermark.
+        ' Values of 10 or less leave the image unchanged. Backup reports 15 (Progress25), then 30
+        ' and 50 (Progress50), then 80 and 100 (Progress100), so it never shows Progress75.
         If (e.ProgressPercentage > 10 And e.ProgressPercentage < 26) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress25
 
         ElseIf (e.ProgressPercentage > 25 And e.ProgressPercentage < 51) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress50
 
         ElseIf (e.ProgressPercentage > 50 And e.ProgressPercentage < 76) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress75
 
         ElseIf (e.ProgressPercentage > 75) And (e.ProgressPercentage < 101) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
 
     End Sub
@@ -254,18 +254,18 @@ Module ProfileBackup
     Private Sub workerRestoreBrowser_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
 
         ' Restore reports 10 first, which is below every range and leaves the image unchanged. It
-        ' then reports 30 and 45 (Footer), 60 (Watermark) and 100 (Placeholder).
+        ' then reports 30 and 45 (Progress50), 60 (Progress75) and 100 (Progress100).
         If (e.ProgressPercentage > 10 And e.ProgressPercentage < 26) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress25
 
         ElseIf (e.ProgressPercentage > 25 And e.ProgressPercentage < 51) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress50
 
         ElseIf (e.ProgressPercentage > 50 And e.ProgressPercentage < 76) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress75
 
         ElseIf (e.ProgressPercentage > 75) And (e.ProgressPercentage < 101) Then
-            MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
     End Sub
 
@@ -319,7 +319,7 @@ Module ProfileBackup
         For i As Integer = 0 To myProcesses.Length - 1
             If Not ZipBackup.HasProcessName(myProcesses(i), UiText.OperaProcessName) Then
             Else
-                Dim Messagetokens() As String = {LocalizedText.UiText22, " ", _profileName, " ", LocalizedText.UiText23}
+                Dim Messagetokens() As String = {LocalizedText.CloseProgramPrefix, " ", _profileName, " ", LocalizedText.CloseProgramSuffix}
                 MessageBox.Show(String.Concat(Messagetokens))
                 Exit Sub
             End If
@@ -392,7 +392,7 @@ Module ProfileBackup
 
             'Display message if Opera not installed
         Else
-            MessageBox.Show(LocalizedText.UiText24, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.ProgramFolderNotFoundText, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
     End Sub

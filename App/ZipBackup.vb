@@ -81,13 +81,13 @@ Module ZipBackup
     ''' </summary>
     Private Sub BackupWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress25
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress50
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress75
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
     End Sub
     ''' <summary>
@@ -175,13 +175,13 @@ Module ZipBackup
     End Sub
     Private Sub RestoreWorker_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
         If e.ProgressPercentage > 10 And e.ProgressPercentage < 26 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Thumbnail
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress25
         ElseIf e.ProgressPercentage > 25 And e.ProgressPercentage < 51 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Footer
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress50
         ElseIf e.ProgressPercentage > 50 And e.ProgressPercentage < 76 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Watermark
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress75
         ElseIf e.ProgressPercentage > 75 And e.ProgressPercentage < 101 Then
-            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Placeholder
+            My.Forms.MainForm.ProgressBar1.Image = LocalizedResources.Progress100
         End If
     End Sub
     Private Sub RestoreWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
@@ -214,7 +214,7 @@ Module ZipBackup
 
             ' The comparison ignores case.
             If ZipBackup.HasProcessName(processes(index), processName) Then
-                Dim parts As String() = New String() {LocalizedText.UiText22, " ", backupName, " ", LocalizedText.UiText23}
+                Dim parts As String() = New String() {LocalizedText.CloseProgramPrefix, " ", backupName, " ", LocalizedText.CloseProgramSuffix}
                 Dim answer As DialogResult = MessageBox.Show(String.Concat(parts))
                 My.Forms.MainForm.DisableProgressbar()
                 Exit Sub
@@ -261,7 +261,7 @@ Module ZipBackup
                 End Try
             End If
         Else
-            MessageBox.Show(LocalizedText.UiText24, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.ProgramFolderNotFoundText, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
     End Sub

@@ -62,7 +62,7 @@ Module UpdateDownloader
 
         If connesso = True Then
         Else
-            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         My.Forms.UpdateForm.UpdateProgressBar.Value = 10
@@ -73,7 +73,7 @@ Module UpdateDownloader
         If connected = True Then
 
         Else
-            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -91,7 +91,7 @@ Module UpdateDownloader
         Try
             My.Computer.Network.DownloadFile(UiText.akb(), Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + UiText.aka())
         Catch ex As Exception
-            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.NetworkErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         My.Forms.UpdateForm.UpdateProgressBar.Value = 60
 

@@ -56,18 +56,18 @@ Public Class LanguageTests
             Microsoft.Win32.Registry.SetValue(Key, "Language", "ita")
             LocalizedText.LoadLanguage()
             Assert.Equal("Italiano", LocalizedText.LanguageDisplayName)
-            Assert.Equal("Avvia", LocalizedText.UiText04)
+            Assert.Equal("Avvia", LocalizedText.StartText)
 
             Microsoft.Win32.Registry.SetValue(Key, "Language", "tst")
             LocalizedText.LoadLanguage()
             Assert.Equal("Test", LocalizedText.LanguageDisplayName)
-            Assert.Equal("Go", LocalizedText.UiText04)
+            Assert.Equal("Go", LocalizedText.StartText)
 
             Microsoft.Win32.Registry.SetValue(Key, "Language", "xyz")
             Ui.Run(AddressOf LocalizedText.LoadLanguage, Ui.Press("OK"))
             Assert.Equal({"Cannot load the language. English language will set as default"}, Ui.Messages)
             Assert.Equal("English", LocalizedText.LanguageDisplayName)
-            Assert.Equal("Start", LocalizedText.UiText04)
+            Assert.Equal("Start", LocalizedText.StartText)
         Finally
             File.Delete(own)
             Microsoft.Win32.Registry.SetValue(Key, "Language", "eng")

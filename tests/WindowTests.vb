@@ -24,7 +24,7 @@ Public Class WindowTests
                End Sub)
         Assert.Equal("About - 1.0.0.0", Ui.Get(Function() Forms.AboutForm.Text))
         Assert.Equal("VersionPrefixApp", Ui.Get(Function() Forms.AboutForm.VersionLabel.Text))
-        Assert.Equal(LocalizedResources.Title, Ui.Get(Function() Forms.AboutForm.ChangelogTextBox.Text))
+        Assert.Equal(LocalizedResources.Changelog, Ui.Get(Function() Forms.AboutForm.ChangelogTextBox.Text))
         Assert.NotNull(Ui.Get(Function() Forms.AboutForm.FacebookPictureBox.Image))
         Ui.Run(Sub() GetType(Control).GetMethod("OnMouseHover", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.AboutForm.TwitterPictureBox, {EventArgs.Empty}))
         Assert.Equal(Cursors.Hand, Ui.Get(Function() Forms.AboutForm.TwitterPictureBox.Cursor))
@@ -37,7 +37,7 @@ Public Class WindowTests
                        Forms.AboutForm = Nothing
                        Forms.AboutForm.Show()
                    End Sub)
-            Assert.Equal(LocalizedResources.Description, Ui.Get(Function() Forms.AboutForm.ChangelogTextBox.Text))
+            Assert.Equal(LocalizedResources.ChangelogTranslated, Ui.Get(Function() Forms.AboutForm.ChangelogTextBox.Text))
         Finally
             Microsoft.Win32.Registry.SetValue(Key, "Language", "eng")
         End Try
