@@ -45,16 +45,15 @@ Public NotInheritable Class AboutForm
         Me.FacebookPictureBox.Cursor = Cursors.Hand
     End Sub
     Private Sub FacebookPictureBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles FacebookPictureBox.Click
-        Dim PaOP As String = UiText.FacebookLink()
-        Process.Start(PaOP)
+        Process.Start(UiText.FacebookLink())
 
     End Sub
     Private Sub TwitterPictureBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TwitterPictureBox.Click
-        Dim PaOP As Process = Process.Start(UiText.TwitterLink())
+        Process.Start(UiText.TwitterLink())
 
     End Sub
     Private Sub YoutubePictureBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles YoutubePictureBox.Click
-        Dim PaOP As Process = Process.Start(UiText.YoutubeLink())
+        Process.Start(UiText.YoutubeLink())
 
     End Sub
 

@@ -15,25 +15,24 @@ Module ArchiveJobs
         unzipWorker = ZipBackup.CreateWorker(AddressOf UnzipWorker_DoWork, AddressOf UnzipWorker_ProgressChanged, AddressOf UnzipWorker_RunWorkerCompleted)
     End Sub
 
-    Private Sub ZipWorker_DoWork(ByVal e As Object, ByVal f As DoWorkEventArgs)
+    Private Sub ZipWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         ' This method will run on a thread other than the UI thread.
         ' Be sure not to manipulate any Windows Forms controls created
         ' on the UI thread from this method.
-        Dim worker As BackgroundWorker = CType(e, BackgroundWorker)
+        Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
         ' Cancellation is checked only once, before any work starts. After that the job runs to
         ' the end.
         If zipWorker.CancellationPending Then
-            f.Cancel = True
+            e.Cancel = True
             Return
         End If
 
         worker.ReportProgress(10)
-        Dim targetFile As String = archivePath
 
         Dim prefixLength As Integer
         ' Using closes the archive file even when a source file cannot be read.
-        Using fileStream As FileStream = File.Create(targetFile)
+        Using fileStream As FileStream = File.Create(archivePath)
             Dim zipStream As New ZipOutputStream(fileStream)
             With zipStream
                 .SetLevel(3)
@@ -56,22 +55,22 @@ Module ArchiveJobs
         worker.ReportProgress(100)
     End Sub
 
-    Private Sub ZipWorker_ProgressChanged(ByVal e As Object, ByVal f As ProgressChangedEventArgs)
+    Private Sub ZipWorker_ProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs)
         ' This method will run on the UI thread. It can be used
         ' to update the UI as the computation progresses.
     End Sub
 
     ''' <summary>
-    ''' Button1 is re-enabled on every outcome. The info message appears only on success, and an
+    ''' StartButton is re-enabled on every outcome. The info message appears only on success, and an
     ''' exception from DoWork shows its own message.
     ''' </summary>
-    Private Sub ZipWorker_RunWorkerCompleted(ByVal e As Object, ByVal f As RunWorkerCompletedEventArgs)
+    Private Sub ZipWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         ' This method will be called when the worker has completed or be cancelled
         ' All the Visual controls are available here
-        If f.Cancelled Then
+        If e.Cancelled Then
             My.Forms.MainForm.StartButton.Enabled = True
-        ElseIf f.Error IsNot Nothing Then
-            MessageBox.Show(f.Error.Message)
+        ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
@@ -79,11 +78,11 @@ Module ArchiveJobs
         End If
     End Sub
 
-    Private Sub UnzipWorker_DoWork(ByVal e As Object, ByVal f As DoWorkEventArgs)
-        Dim worker As BackgroundWorker = CType(e, BackgroundWorker)
+    Private Sub UnzipWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+        Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
         If unzipWorker.CancellationPending Then
-            f.Cancel = True
+            e.Cancel = True
             Return
         End If
 
@@ -139,16 +138,16 @@ Module ArchiveJobs
         Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function
 
-    Private Sub UnzipWorker_ProgressChanged(ByVal e As Object, ByVal f As ProgressChangedEventArgs)
+    Private Sub UnzipWorker_ProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs)
 
     End Sub
 
-    Private Sub UnzipWorker_RunWorkerCompleted(ByVal e As Object, ByVal f As RunWorkerCompletedEventArgs)
+    Private Sub UnzipWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
 
-        If f.Cancelled Then
+        If e.Cancelled Then
             My.Forms.MainForm.StartButton.Enabled = True
-        ElseIf f.Error IsNot Nothing Then
-            MessageBox.Show(f.Error.Message)
+        ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
             My.Forms.MainForm.StartButton.Enabled = True
         Else
             InfoDialog.ShowInfoMessage()
@@ -160,12 +159,9 @@ Module ArchiveJobs
         My.Forms.MainForm.ModList.Items.Add(item)
     End Sub
 
-    Public Sub StartArchiveOperation(ByVal archiveName As String, ByVal processName As String, ByVal folderPath As String)
+    Public Sub StartArchiveOperation(ByVal fileName As String, ByVal processName As String, ByVal folder As String)
         Dim i As Integer
         Dim processes() As Process
-        Dim folder, fileName As String
-        fileName = archiveName
-        folder = folderPath
         processes = Process.GetProcesses()
         ' The process name is compared case-insensitively. A single match stops the operation
         ' before any dialog opens.
@@ -176,7 +172,8 @@ Module ArchiveJobs
             End If
         Next i
         If My.Computer.FileSystem.DirectoryExists(folder) Then
-            ' CheckBox1 takes precedence over CheckBox2. If neither is checked, nothing happens.
+            ' The backup option takes precedence over the restore option. If neither is checked,
+            ' nothing happens.
             If My.Forms.MainForm.ProfilesBackupFile.Checked Then
                 Try
                     My.Forms.MainForm.SaveFileDialog1.FileName = fileName
@@ -188,8 +185,8 @@ Module ArchiveJobs
                         archivePath = My.Forms.MainForm.SaveFileDialog1.FileName
                         zipWorker.RunWorkerAsync()
                     End If
-                Catch myException As Exception
-                    Console.Error.WriteLine("exception: {0}", myException.ToString())
+                Catch exception As Exception
+                    Console.Error.WriteLine("exception: {0}", exception.ToString())
                 End Try
             ElseIf My.Forms.MainForm.ModuleInfoBackupfile.Checked Then
                 Try
@@ -199,8 +196,8 @@ Module ArchiveJobs
                         archivePath = My.Forms.MainForm.ModuleinfoOpenFileDialog1.FileName
                         unzipWorker.RunWorkerAsync()
                     End If
-                Catch myException As Exception
-                    Console.Error.WriteLine("exception: {0}", myException.ToString())
+                Catch exception As Exception
+                    Console.Error.WriteLine("exception: {0}", exception.ToString())
                 End Try
             End If
             Exit Sub

@@ -49,7 +49,7 @@ Module CacheCleaner
     Public Sub ShowFirefoxSizes()
         ClearResultLists()
 
-        Dim FirefoxOptimizationValues As New optimization.FirefoxClass
+        Dim FirefoxOptimizationValues As optimization.FirefoxClass
         FirefoxOptimizationValues = Optimizer.FirefoxOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & FirefoxOptimizationValues.Version)
@@ -73,7 +73,7 @@ Module CacheCleaner
     ''' by label text rather than by position.
     ''' </summary>
     Public Sub CleanFirefox()
-        Dim FirefoxOptimizationValues As New optimization.FirefoxClass
+        Dim FirefoxOptimizationValues As optimization.FirefoxClass
         Dim FirefoxOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         ' Paths and sizes are taken from the shared Optimizer as they stand at this call.
@@ -207,7 +207,7 @@ Module CacheCleaner
     Public Sub ShowOperaSizes()
         ClearResultLists()
 
-        Dim OperaOptimizationValues As New optimization.OperaClass
+        Dim OperaOptimizationValues As optimization.OperaClass
         OperaOptimizationValues = Optimizer.OperaOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & OperaOptimizationValues.Version)
@@ -226,7 +226,7 @@ Module CacheCleaner
     ''' OldVersions, not by file pattern.
     ''' </summary>
     Public Sub CleanOpera()
-        Dim OperaOptimizationValues As New optimization.OperaClass
+        Dim OperaOptimizationValues As optimization.OperaClass
         Dim OperaOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         OperaOptimizationValues = Optimizer.OperaOptimization
@@ -315,7 +315,7 @@ Module CacheCleaner
     Public Sub ShowPaleMoonSizes()
         ClearResultLists()
 
-        Dim PaleMoonOptimizationValues As New optimization.PaleMoonClass
+        Dim PaleMoonOptimizationValues As optimization.PaleMoonClass
         PaleMoonOptimizationValues = Optimizer.PaleMoonOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & PaleMoonOptimizationValues.Version)
@@ -334,7 +334,7 @@ Module CacheCleaner
     ''' backups and thumbnails lose files only.
     ''' </summary>
     Public Sub CleanPaleMoon()
-        Dim PaleMoonOptimizationValues As New optimization.PaleMoonClass
+        Dim PaleMoonOptimizationValues As optimization.PaleMoonClass
         Dim PaleMoonOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         PaleMoonOptimizationValues = Optimizer.PaleMoonOptimization
@@ -416,7 +416,7 @@ Module CacheCleaner
     Public Sub ShowIceDragonSizes()
         ClearResultLists()
 
-        Dim IceDragonOptimizationValues As New optimization.IceDragonClass
+        Dim IceDragonOptimizationValues As optimization.IceDragonClass
         IceDragonOptimizationValues = Optimizer.ComodoIceDragonOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & IceDragonOptimizationValues.Version)
@@ -435,7 +435,7 @@ Module CacheCleaner
     ''' CleanFirefox.
     ''' </summary>
     Public Sub CleanIceDragon()
-        Dim IceDragonOptimizationValues As New optimization.IceDragonClass
+        Dim IceDragonOptimizationValues As optimization.IceDragonClass
         Dim IceDragonOptimizationCheckedValues As CheckedListBox.CheckedItemCollection
 
         IceDragonOptimizationValues = Optimizer.ComodoIceDragonOptimization
@@ -515,7 +515,7 @@ Module CacheCleaner
     Public Sub ShowDragonSizes()
         ClearResultLists()
 
-        Dim DragonOptimizationValues As New optimization.DragonClass
+        Dim DragonOptimizationValues As optimization.DragonClass
         DragonOptimizationValues = Optimizer.ComodoDragonOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & DragonOptimizationValues.Version)
@@ -530,7 +530,7 @@ Module CacheCleaner
     ''' recorded size is not compared with UiText.zl() first.
     ''' </summary>
     Public Sub CleanDragon()
-        Dim DragonOptimizationValues As New optimization.DragonClass
+        Dim DragonOptimizationValues As optimization.DragonClass
         DragonOptimizationValues = Optimizer.ComodoDragonOptimization
 
         ' The tick is read by position, so this relies on ShowDragonSizes having added the cache
@@ -560,7 +560,7 @@ Module CacheCleaner
     Public Sub ShowMaxthonSizes()
         ClearResultLists()
 
-        Dim MaxthonOptimizationValues As New optimization.MaxthonClass
+        Dim MaxthonOptimizationValues As optimization.MaxthonClass
         MaxthonOptimizationValues = Optimizer.MaxthonOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & MaxthonOptimizationValues.Version)
@@ -574,7 +574,7 @@ Module CacheCleaner
     ''' Clears Maxthon's cache folder when the first entry is ticked, then rebuilds the lists.
     ''' </summary>
     Public Sub CleanMaxthon()
-        Dim MaxthonOptimizationValues As New optimization.MaxthonClass
+        Dim MaxthonOptimizationValues As optimization.MaxthonClass
         MaxthonOptimizationValues = Optimizer.MaxthonOptimization
 
         ' The tick is read by position and relies on ShowMaxthonSizes adding the cache entry
@@ -602,7 +602,7 @@ Module CacheCleaner
     Public Sub ShowGoogleChromeSizes()
         ClearResultLists()
 
-        Dim GoogleChrome_OptimizationValues As New optimization.GoogleChromeClass
+        Dim GoogleChrome_OptimizationValues As optimization.GoogleChromeClass
         GoogleChrome_OptimizationValues = Optimizer.GoogleChromeOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChrome_OptimizationValues.Version)
@@ -619,7 +619,7 @@ Module CacheCleaner
     ''' is made before deleting.
     ''' </summary>
     Public Sub CleanGoogleChrome()
-        Dim GoogleChrome_OptimizationValues As New optimization.GoogleChromeClass
+        Dim GoogleChrome_OptimizationValues As optimization.GoogleChromeClass
         GoogleChrome_OptimizationValues = Optimizer.GoogleChromeOptimization
 
         ' Positions 0, 1 and 2 rely on ShowGoogleChromeSizes adding cache, application cache and
@@ -674,7 +674,7 @@ Module CacheCleaner
     Public Sub ShowGoogleChromeCanarySizes()
         ClearResultLists()
 
-        Dim GoogleChromeCanary_OptimizationValues As New optimization.GoogleChromeCanaryClass
+        Dim GoogleChromeCanary_OptimizationValues As optimization.GoogleChromeCanaryClass
         GoogleChromeCanary_OptimizationValues = Optimizer.GoogleChromeCanaryOptimization
 
         My.Forms.SoftwareOptimizerForm.listSoftwareInfo.Items.Add(LocalizedText.SoftwareVersionText & ": " & GoogleChromeCanary_OptimizationValues.Version)
@@ -691,7 +691,7 @@ Module CacheCleaner
     ''' the remaining folders and the refresh.
     ''' </summary>
     Public Sub CleanGoogleChromeCanary()
-        Dim GoogleChromeCanary_OptimizationValues As New optimization.GoogleChromeCanaryClass
+        Dim GoogleChromeCanary_OptimizationValues As optimization.GoogleChromeCanaryClass
         GoogleChromeCanary_OptimizationValues = Optimizer.GoogleChromeCanaryOptimization
 
         ' Positions 0, 1 and 2 rely on ShowGoogleChromeCanarySizes adding cache, application cache

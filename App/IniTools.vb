@@ -7,8 +7,8 @@ Module IniTools
 #Region "StringProperty Functions"
 #Region "StringPropertyReader Function"
 #Region "IniFileReader"
-        Private Declare Auto Function GetPrivateProfileString Lib "kernel32.dll" (ByVal p0 As String, ByVal p1 As String, _
-            ByVal p2 As String, ByVal p3 As String, ByVal p4 As Int32, ByVal p5 As String) As Int32
+        Private Declare Auto Function GetPrivateProfileString Lib "kernel32.dll" (ByVal lpAppName As String, ByVal lpKeyName As String, _
+            ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
 #End Region
         ''' <summary>
         ''' Reads a value into a 255-character buffer, so longer values come back cut short. A
@@ -36,8 +36,8 @@ Module IniTools
 
 #Region "StringPropertyWriter Function"
 #Region "IniFileWriter"
-        Private Declare Auto Function WritePrivateProfileString Lib "kernel32.dll" (ByVal p0 As String, ByVal p1 As String, _
-            ByVal p2 As String, ByVal p3 As String) As Int32
+        Private Declare Auto Function WritePrivateProfileString Lib "kernel32.dll" (ByVal lpAppName As String, ByVal lpKeyName As String, _
+            ByVal lpString As String, ByVal lpFileName As String) As Int32
 #End Region
         ''' <summary>
         ''' Returns True only when the API reports a nonzero result. When throwOnError is set, a
@@ -54,7 +54,7 @@ Module IniTools
                 End If
                 Throw New Exception(message)
             End If
-            Return CBool(IIf((result = 0), (False), (True)))
+            Return result <> 0
         End Function
 #End Region
 

@@ -6,7 +6,7 @@ Imports System.Xml
 Partial Public NotInheritable Class LanguageForm
 
 
-    Dim MioAssembly As resources.resources = New resources.resources()
+    Dim bandiere As resources.resources = New resources.resources()
 
 
     Public Sub New()
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class LanguageForm
                         ' selezionare la lingua attuale
                         combo_scelta_lingua.SelectedItem = leggiLingue.GetElementsByTagName("messaggi_nome_lingua").Item(0).InnerText
 
-                        pbox_bandiera.Image = MioAssembly.CaricaBandiera(risultato1)
+                        pbox_bandiera.Image = bandiere.CaricaBandiera(risultato1)
 
 
                     End If
@@ -104,103 +104,103 @@ Partial Public NotInheritable Class LanguageForm
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_inglese)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_inglese)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_inglese)
 
             ElseIf lingua = "Italiano" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_italiano)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_italiano)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_italiano)
 
             ElseIf lingua = "Français" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_francese)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_francese)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_francese)
 
             ElseIf lingua = "Español" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_spagnolo)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_spagnolo)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_spagnolo)
 
             ElseIf lingua = "Deutsch" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_tedesco)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_tedesco)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_tedesco)
 
             ElseIf lingua = "Polski" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_polacco)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_polacco)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_polacco)
 
             ElseIf lingua = "Português" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_portoghese)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_portoghese)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_portoghese)
 
             ElseIf lingua = "русский" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_russo)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_russo)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_russo)
 
             ElseIf lingua = "한국어" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_coreano)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_coreano)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_coreano)
 
             ElseIf lingua = "中文（傳統）" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_cinese_t)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_cinese_t)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_cinese_t)
 
             ElseIf lingua = "中文（简体）" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_cinese_s)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_cinese_s)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_cinese_s)
 
             ElseIf lingua = "Danship" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_danship)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_danship)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_danship)
 
             ElseIf lingua = "Romanian" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_romanian)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_romanian)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_romanian)
 
             ElseIf lingua = "Dutch" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_dutch)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_dutch)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_dutch)
 
             ElseIf lingua = "Vietnamino" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, Globals.v_lingua_vietnamino)
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera(Globals.v_lingua_vietnamino)
+                pbox_bandiera.Image = bandiere.CaricaBandiera(Globals.v_lingua_vietnamino)
 
             ElseIf lingua = "Lingua_16" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, "L16")
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera("L16")
+                pbox_bandiera.Image = bandiere.CaricaBandiera("L16")
 
             ElseIf lingua = "Lingua_17" Then
 
                 My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, "L17")
 
-                pbox_bandiera.Image = MioAssembly.CaricaBandiera("L17")
+                pbox_bandiera.Image = bandiere.CaricaBandiera("L17")
 
             Else
 
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class LanguageForm
 
                             My.Computer.Registry.SetValue(Globals.v_start_register & Globals.v_config_register, Globals.v_config_lingua_H, risultato1)
 
-                            pbox_bandiera.Image = MioAssembly.CaricaBandiera(risultato1)
+                            pbox_bandiera.Image = bandiere.CaricaBandiera(risultato1)
 
                             Exit For
                         End If
@@ -258,7 +258,7 @@ Partial Public NotInheritable Class LanguageForm
     End Sub
 
     ' il link nella finestra di dialogo del nostro sito
-    Private Sub linkblack_sitoweb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.Click
+    Private Sub label_sitoweb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.Click
 
         ' The address opened comes from the localized text, not from the label's own text.
         System.Diagnostics.Process.Start(LocalizedText.WebsiteAddress)
@@ -268,7 +268,7 @@ Partial Public NotInheritable Class LanguageForm
     ''' <summary>
     ''' Blue text and a hand cursor make the label behave like a link. MouseLeave restores both.
     ''' </summary>
-    Private Sub linkblack_sitoweb_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.MouseHover
+    Private Sub label_sitoweb_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.MouseHover
 
         label_sitoweb.ForeColor = System.Drawing.Color.Blue
         label_sitoweb.Cursor = System.Windows.Forms.Cursors.Hand
@@ -276,7 +276,7 @@ Partial Public NotInheritable Class LanguageForm
 
     End Sub
 
-    Private Sub linkblack_sitoweb_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.MouseLeave
+    Private Sub label_sitoweb_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles label_sitoweb.MouseLeave
 
         label_sitoweb.ForeColor = System.Drawing.Color.Black
         label_sitoweb.Cursor = System.Windows.Forms.Cursors.Default

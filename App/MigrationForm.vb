@@ -141,7 +141,7 @@ Public Class MigrationForm
         DisableInputs()
         ' The destination program is passed as its display text. The timer then polls
         ' StatoConversione, and the inputs stay disabled until a final state is reached.
-        oMigration.MigrazioneBackupStessoEngine(txtFileOrigine.Text, txtFileDestinazione.Text, cmbMigrationDestination.Text.ToString)
+        oMigration.MigrazioneBackupStessoEngine(txtFileOrigine.Text, txtFileDestinazione.Text, cmbMigrationDestination.Text)
 
     End Sub
 
@@ -178,9 +178,7 @@ Public Class MigrationForm
             Case 1
                 TimerMigrazione.Stop()
                 TimerMigrazione.Enabled = False
-                Dim messaggio As String
-                messaggio = LocalizedText.Error007Text
-                MessageBox.Show(messaggio)
+                MessageBox.Show(LocalizedText.Error007Text)
                 EnableInputs()
             Case 2
                 TimerMigrazione.Stop()
@@ -193,9 +191,7 @@ Public Class MigrationForm
             Case 7
                 TimerMigrazione.Stop()
                 TimerMigrazione.Enabled = False
-                Dim messaggio As String
-                messaggio = LocalizedText.Error009Text
-                MessageBox.Show(messaggio)
+                MessageBox.Show(LocalizedText.Error009Text)
                 EnableInputs()
                 Exit Sub
             Case 8

@@ -6,8 +6,8 @@ Imports ICSharpCode.SharpZipLib.Core
 
 #Region "Async Compress Extract"
 Module ModArchiveTools
-    Private saveTo As String
-    Private FolderToExtract As String
+    Private archivePath As String
+    Private modFolder As String
     Private asyncWorkerStartCompressFolder As BackgroundWorker
     Private asyncWorkerStartExtractFolder As BackgroundWorker
 
@@ -27,9 +27,8 @@ Module ModArchiveTools
         Else
             worker.ReportProgress(10)
 
-            Dim outputPath As String = saveTo
             ' Using closes the archive file even when a source file cannot be read.
-            Using fsOut As FileStream = File.Create(outputPath)
+            Using fsOut As FileStream = File.Create(archivePath)
                 Dim zipStream As ZipOutputStream = New ZipOutputStream(fsOut)
                 zipStream.SetLevel(3)
                 zipStream.Password = ""
@@ -38,9 +37,9 @@ Module ModArchiveTools
                 ' The offset drops the source folder and its separator so entries are stored relative
                 ' to it. Example: "C:\Data" has length 7, plus 1 gives 8, and
                 ' "C:\Data\a.txt".Substring(8) is "a.txt".
-                Dim baseLength As Integer = FolderToExtract.Length
-                If Not FolderToExtract.EndsWith("\") Then baseLength += 1
-                AddFolderToZip(FolderToExtract, zipStream, baseLength)
+                Dim baseLength As Integer = modFolder.Length
+                If Not modFolder.EndsWith("\") Then baseLength += 1
+                AddFolderToZip(modFolder, zipStream, baseLength)
                 worker.ReportProgress(70)
                 ' With IsStreamOwner set, Close also closes fsOut. Closing the zip stream finishes the
                 ' archive.
@@ -86,19 +85,19 @@ Module ModArchiveTools
 
     Private Sub AddFolderToZip(ByVal folder As String, ByVal zip As ZipOutputStream, ByVal folderOffset As Integer)
         Dim fileBuffer As Byte()
-        Dim fileEntrys As FileInfo
+        Dim fileInfo As FileInfo
         Dim files() As String = Directory.GetFiles(folder)
         For Each filePath As String In files
-            fileEntrys = New FileInfo(filePath)
+            fileInfo = New FileInfo(filePath)
             Dim entryName As String = filePath.Substring(folderOffset)
             ' CleanName removes any drive prefix and turns backslashes into forward slashes, as
             ' zip entry names require.
             entryName = ZipEntry.CleanName(entryName)
             Dim newEntry As ZipEntry = New ZipEntry(entryName)
-            newEntry.DateTime = fileEntrys.LastWriteTime
+            newEntry.DateTime = fileInfo.LastWriteTime
             ' Size and time come from the file on disk and are set before PutNextEntry writes the
             ' entry header.
-            newEntry.Size = fileEntrys.Length
+            newEntry.Size = fileInfo.Length
             zip.PutNextEntry(newEntry)
             fileBuffer = New Byte(4095) {}
 
@@ -111,8 +110,8 @@ Module ModArchiveTools
 
         ' Recursion keeps the same offset, so names in subfolders keep their relative path, for
         ' example "sub/b.txt".
-        For Each folders As String In Directory.GetDirectories(folder)
-            AddFolderToZip(folders, zip, folderOffset)
+        For Each subFolder As String In Directory.GetDirectories(folder)
+            AddFolderToZip(subFolder, zip, folderOffset)
         Next
 
     End Sub
@@ -130,7 +129,7 @@ Module ModArchiveTools
 
             Dim archive As ZipFile = Nothing
             Try
-                Dim fs As FileStream = File.OpenRead(saveTo)
+                Dim fs As FileStream = File.OpenRead(archivePath)
                 archive = New ZipFile(fs)
 
                 If Not String.IsNullOrEmpty("") Then
@@ -140,7 +139,7 @@ Module ModArchiveTools
                 worker.ReportProgress(20)
                 ' The trailing separator keeps the prefix test below from matching a sibling such
                 ' as "C:\DataX" when the root is "C:\Data".
-                Dim extractRoot As String = Path.GetFullPath(FolderToExtract)
+                Dim extractRoot As String = Path.GetFullPath(modFolder)
                 If Not extractRoot.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
                     extractRoot &= Path.DirectorySeparatorChar
                 End If
@@ -154,7 +153,7 @@ Module ModArchiveTools
 
                     ' Entry names are resolved against the target first. A name such as "..\x.txt"
                     ' resolves above the root, fails the test and is skipped.
-                    Dim fullZipToPath As String = Path.GetFullPath(Path.Combine(FolderToExtract, entry.Name))
+                    Dim fullZipToPath As String = Path.GetFullPath(Path.Combine(modFolder, entry.Name))
                     If Not fullZipToPath.StartsWith(extractRoot, StringComparison.OrdinalIgnoreCase) Then
                         Continue For
                     End If
@@ -230,7 +229,7 @@ Module ModArchiveTools
             If modFiles.Count > 0 Then
                 For index = 0 To modFiles.Count - 1
                     ini = New IniTools.IniFile()
-                    MainForm.ModList.Items.Add(ini.ReadIniString(modFiles(index).ToString(), UiText.IniSection, UiText.IniNameKey, "", False).ToString())
+                    MainForm.ModList.Items.Add(ini.ReadIniString(modFiles(index), UiText.IniSection, UiText.IniNameKey, "", False))
                 Next
             End If
         Catch ex As Exception
@@ -255,13 +254,13 @@ Module ModArchiveTools
             If modFiles.Count > 0 Then
                 For index = 0 To modFiles.Count - 1
                     ini = New IniTools.IniFile()
-                    If modName = ini.ReadIniString(modFiles(index).ToString(), UiText.IniSection, UiText.IniNameKey, "", False).ToString() Then
-                        software = ini.ReadIniString(modFiles(index).ToString(), "Module Info", "Software", "", False)
-                        folder = ini.ReadIniString(modFiles(index).ToString(), "Module Info", "Folder", "", False)
+                    If modName = ini.ReadIniString(modFiles(index), UiText.IniSection, UiText.IniNameKey, "", False) Then
+                        software = ini.ReadIniString(modFiles(index), "Module Info", "Software", "", False)
+                        folder = ini.ReadIniString(modFiles(index), "Module Info", "Folder", "", False)
                         ' The stored folder may hold placeholders and is expanded to this
                         ' machine's paths before use.
                         folder = FromPortablePath(folder)
-                        fileName = ini.ReadIniString(modFiles(index).ToString(), "Module Info", "Filename", "", False)
+                        fileName = ini.ReadIniString(modFiles(index), "Module Info", "Filename", "", False)
                         StartModOperation(software, folder, fileName)
                     End If
                 Next
@@ -274,34 +273,29 @@ Module ModArchiveTools
     Public Sub StartModOperation(ByVal software As String, ByVal folder As String, ByVal processName As String)
         Dim index As Integer
         Dim processes As Process()
-        Dim targetFolder As String
-        Dim fileName As String
-
-        fileName = software
-        targetFolder = folder
         processes = Process.GetProcesses()
         ' Process.ProcessName has no ".exe", so the Filename value must also lack it to match.
         ' The comparison is case-insensitive.
         For index = 0 To processes.Length - 1
             If ZipBackup.HasProcessName(processes(index), processName) Then
-                MessageBox.Show(LocalizedText.CloseProgramPrefix & " " & fileName & " " & LocalizedText.CloseProgramSuffix)
+                MessageBox.Show(LocalizedText.CloseProgramPrefix & " " & software & " " & LocalizedText.CloseProgramSuffix)
                 Return
             End If
         Next
 
-        If My.Computer.FileSystem.DirectoryExists(targetFolder) Then
+        If My.Computer.FileSystem.DirectoryExists(folder) Then
             ' If both options are checked, backup wins.
             If MainForm.ProfilesBackupFile.Checked Then
                 Try
                     ' The software name is offered as the default archive name.
-                    MainForm.SaveFileDialog1.FileName = fileName
+                    MainForm.SaveFileDialog1.FileName = software
                     ' If the worker is still busy, the chosen file is dropped without a message.
                     If MainForm.SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartCompressFolder.IsBusy Then
                         MainForm.StartButton.Enabled = False
                         ' Both workers read these shared module fields, so they must be set before
                         ' RunWorkerAsync.
-                        FolderToExtract = targetFolder
-                        saveTo = MainForm.SaveFileDialog1.FileName
+                        modFolder = folder
+                        archivePath = MainForm.SaveFileDialog1.FileName
                         asyncWorkerStartCompressFolder.RunWorkerAsync()
                     End If
                 Catch ex As Exception
@@ -311,8 +305,8 @@ Module ModArchiveTools
                 Try
                     If MainForm.ModuleinfoOpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not asyncWorkerStartExtractFolder.IsBusy Then
                         MainForm.StartButton.Enabled = False
-                        FolderToExtract = targetFolder
-                        saveTo = MainForm.ModuleinfoOpenFileDialog1.FileName
+                        modFolder = folder
+                        archivePath = MainForm.ModuleinfoOpenFileDialog1.FileName
                         asyncWorkerStartExtractFolder.RunWorkerAsync()
                     End If
                 Catch ex As Exception

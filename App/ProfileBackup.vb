@@ -27,7 +27,7 @@ Module ProfileBackup
 
     Private Sub workerBackupBrowser_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
 
-        Dim worker1 As BackgroundWorker = CType(sender, BackgroundWorker)
+        Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
         ' Cancellation is checked only once, before any file is created, so a running backup
         ' cannot be stopped.
@@ -65,11 +65,11 @@ Module ProfileBackup
             Dim prefixDirMailProfile As Integer = _operaProfilePath.Length + If(_operaProfilePath.EndsWith("\"), 0, 1)
             Dim prefixDirOperaSharedprofile As Integer = _operaSharedProfilePath.Length + If(_operaSharedProfilePath.EndsWith("\"), 0, 1)
 
-            worker1.ReportProgress(15)
+            worker.ReportProgress(15)
 
             CompressFolder(_operaProfilePath, destinationStreamMailProfile, prefixDirMailProfile)
 
-            worker1.ReportProgress(30)
+            worker.ReportProgress(30)
 
             ' With IsStreamOwner set, Close also closes the FileStream, which finishes the archive and
             ' releases the file. This must happen before the outer pass reads the file.
@@ -78,7 +78,7 @@ Module ProfileBackup
 
             CompressFolder(_operaSharedProfilePath, destinationStreamOperaSharedprofile, prefixDirOperaSharedprofile)
 
-            worker1.ReportProgress(50)
+            worker.ReportProgress(50)
 
             destinationStreamOperaSharedprofile.IsStreamOwner = True
             destinationStreamOperaSharedprofile.Close()
@@ -88,14 +88,14 @@ Module ProfileBackup
             ' rather than the profile files themselves.
             CompressFolder(_selectedPath, destinationStreamBrowser, prefixDirBrowser)
 
-            worker1.ReportProgress(80)
+            worker.ReportProgress(80)
             'Delete the created files
 
             My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
             My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently, UICancelOption.DoNothing)
 
-            worker1.ReportProgress(100)
+            worker.ReportProgress(100)
 
             destinationStreamBrowser.IsStreamOwner = True
             destinationStreamBrowser.Close()
@@ -141,34 +141,34 @@ Module ProfileBackup
     'browser restore bw
     Private Sub workerRestoreBrowser_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 
-        Dim worker1 As BackgroundWorker = CType(sender, BackgroundWorker)
+        Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
         If _BWRestoreOperaProfile.CancellationPending Then
             e.Cancel = True
             Return
         End If
 
-        Dim performOperaProfile As ZipFile = Nothing
-        Dim performBrowser As ZipFile = Nothing
-        Dim performMailProfile As ZipFile = Nothing
+        Dim backupArchive As ZipFile = Nothing
+        Dim browserArchive As ZipFile = Nothing
+        Dim mailArchive As ZipFile = Nothing
         'open opera profile zip file
         Try
             Dim fsInOperaProfile As FileStream = File.OpenRead(_selectedFile)
-            performOperaProfile = New ZipFile(fsInOperaProfile)
+            backupArchive = New ZipFile(fsInOperaProfile)
             If Not String.IsNullOrEmpty("") Then
-                performOperaProfile.Password = ""
+                backupArchive.Password = ""
             End If
-            worker1.ReportProgress(10)
+            worker.ReportProgress(10)
             ' The user's archive is extracted first into the temp folder, because the two inner
             ' archives opened below come out of it.
-            For Each entry As ZipEntry In DirectCast(performOperaProfile, ZipFile)
+            For Each entry As ZipEntry In backupArchive
                 If Not entry.IsFile Then
                     Continue For
                 End If
-                Dim entryFileName As [String] = entry.Name
+                Dim entryFileName As String = entry.Name
                 Dim buffer As Byte() = New Byte(4095) {}
-                Dim zipStream As Stream = performOperaProfile.GetInputStream(entry)
-                Dim fullZipToPath As [String] = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\", entryFileName)
+                Dim zipStream As Stream = backupArchive.GetInputStream(entry)
+                Dim fullZipToPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\", entryFileName)
                 ' Entries whose resolved path leaves the target folder, for example through "..",
                 ' are skipped and never written.
                 If Not IsPathInsideFolder(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\", fullZipToPath) Then
@@ -183,20 +183,20 @@ Module ProfileBackup
                     StreamUtils.Copy(zipStream, streamWriter, buffer)
                 End Using
             Next
-            worker1.ReportProgress(30)
+            worker.ReportProgress(30)
             ' The inner archive must sit at the root of the user's archive. Backup puts it there
             ' because the temp folder itself was the compression root.
             Dim fsInOperaSharedprofile As FileStream = File.OpenRead(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\browser-profile.zip")
-            performBrowser = New ZipFile(fsInOperaSharedprofile)
-            For Each entry As ZipEntry In performBrowser
+            browserArchive = New ZipFile(fsInOperaSharedprofile)
+            For Each entry As ZipEntry In browserArchive
 
                 If Not entry.IsFile Then
                     Continue For
                 End If
-                Dim entryFileName As [String] = entry.Name
+                Dim entryFileName As String = entry.Name
                 Dim buffer As Byte() = New Byte(4095) {}
-                Dim zipStream As Stream = performBrowser.GetInputStream(entry)
-                Dim fullZipToPath As [String] = Path.Combine(_operaSharedProfilePath, entryFileName)
+                Dim zipStream As Stream = browserArchive.GetInputStream(entry)
+                Dim fullZipToPath As String = Path.Combine(_operaSharedProfilePath, entryFileName)
                 If Not IsPathInsideFolder(_operaSharedProfilePath, fullZipToPath) Then
                     Continue For
                 End If
@@ -209,20 +209,20 @@ Module ProfileBackup
                     StreamUtils.Copy(zipStream, streamWriter, buffer)
                 End Using
             Next
-            worker1.ReportProgress(45)
+            worker.ReportProgress(45)
 
             Dim fsInOperaMailProfile As FileStream = File.OpenRead(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\Backup & Restore\opera\mail-profile.zip")
-            performMailProfile = New ZipFile(fsInOperaMailProfile)
+            mailArchive = New ZipFile(fsInOperaMailProfile)
 
-            For Each entry As ZipEntry In performMailProfile
+            For Each entry As ZipEntry In mailArchive
 
                 If Not entry.IsFile Then
                     Continue For
                 End If
-                Dim entryFileName As [String] = entry.Name
+                Dim entryFileName As String = entry.Name
                 Dim buffer As Byte() = New Byte(4095) {}
-                Dim zipStream As Stream = performMailProfile.GetInputStream(entry)
-                Dim fullZipToPath As [String] = Path.Combine(_operaProfilePath, entryFileName)
+                Dim zipStream As Stream = mailArchive.GetInputStream(entry)
+                Dim fullZipToPath As String = Path.Combine(_operaProfilePath, entryFileName)
                 If Not IsPathInsideFolder(_operaProfilePath, fullZipToPath) Then
                     Continue For
                 End If
@@ -235,17 +235,17 @@ Module ProfileBackup
                     StreamUtils.Copy(zipStream, streamWriter, buffer)
                 End Using
             Next
-            worker1.ReportProgress(60)
+            worker.ReportProgress(60)
 
         Finally
-            For Each archive As ZipFile In {performOperaProfile, performBrowser, performMailProfile}
+            For Each archive As ZipFile In {backupArchive, browserArchive, mailArchive}
                 If archive IsNot Nothing Then
                     archive.IsStreamOwner = True
                     archive.Close()
                 End If
             Next
             ' This runs in Finally, so 100 is reported even when an extraction throws.
-            worker1.ReportProgress(100)
+            worker.ReportProgress(100)
 
         End Try
 
@@ -317,10 +317,9 @@ Module ProfileBackup
         ' Any process with a matching name, compared case-insensitively, stops the whole operation
         ' before any dialog opens.
         For i As Integer = 0 To myProcesses.Length - 1
-            If Not ZipBackup.HasProcessName(myProcesses(i), UiText.OperaProcessName) Then
-            Else
-                Dim Messagetokens() As String = {LocalizedText.CloseProgramPrefix, " ", _profileName, " ", LocalizedText.CloseProgramSuffix}
-                MessageBox.Show(String.Concat(Messagetokens))
+            If ZipBackup.HasProcessName(myProcesses(i), UiText.OperaProcessName) Then
+                Dim messageParts() As String = {LocalizedText.CloseProgramPrefix, " ", _profileName, " ", LocalizedText.CloseProgramSuffix}
+                MessageBox.Show(String.Concat(messageParts))
                 Exit Sub
             End If
         Next
@@ -331,9 +330,9 @@ Module ProfileBackup
 
         If My.Computer.FileSystem.DirectoryExists(_operaSharedProfilePath) Then
 
-            'Check if File+ is selected
+            'Check if back up to a file is selected
             If MainForm.ProfilesBackupFile.Checked Then
-                ' Backup runs when the File menu item is checked and restore when the Appdata one
+                ' Backup runs when the backup option is checked and restore when the restore one
                 ' is. With neither checked, nothing happens.
                 Try
                     'If yes: browse to find out the backup destination
@@ -366,7 +365,7 @@ Module ProfileBackup
                 End Try
 
             ElseIf MainForm.ModuleInfoBackupfile.Checked Then
-                'If not, check if Appdata+ is selected
+                'If not, check if restore from a file is selected
 
                 Try
 
@@ -473,10 +472,10 @@ Module ProfileBackup
                 If Not entry.IsFile Then
                     Continue For
                 End If
-                Dim entryFileName As [String] = entry.Name
+                Dim entryFileName As String = entry.Name
                 Dim buffer As Byte() = New Byte(4095) {}
                 Dim zipStream As Stream = archive.GetInputStream(entry)
-                Dim fullZipToPath As [String] = Path.Combine(outFolder, entryFileName)
+                Dim fullZipToPath As String = Path.Combine(outFolder, entryFileName)
                 If Not IsPathInsideFolder(outFolder, fullZipToPath) Then
                     Continue For
                 End If

@@ -7,15 +7,15 @@ Partial Public NotInheritable Class SoftwareOptimizerForm
     ''' Holds the browser name taken at the last scan. It stays empty until a scan runs, so cleaning
     ''' before any scan matches no case and does nothing.
     ''' </summary>
-    Private browserDir As String = ""
+    Private browserName As String = ""
 
     Private Sub btnScansiona_Click(sender As Object, e As EventArgs) Handles btnScansiona.Click
         listSoftwareInfo.Items.Clear()
         listSoftwareOptimization.Items.Clear()
         ' The name is captured here, so cleaning acts on the scanned browser even if the combo
         ' selection changes afterwards.
-        browserDir = cmb_SoftwareOttimizzazione.Text
-        CacheCleaner.ShowBrowserSizes(browserDir)
+        browserName = cmb_SoftwareOttimizzazione.Text
+        CacheCleaner.ShowBrowserSizes(browserName)
     End Sub
 
     Private Sub SoftwareOptimizerForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -36,7 +36,7 @@ Partial Public NotInheritable Class SoftwareOptimizerForm
         If Not MessageBox.Show(LocalizedText.Notice005Text, LocalizedText.ContinueText & "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
             ' Each case must equal the combo item text exactly. A name with no case is skipped
             ' silently.
-            Select Case browserDir
+            Select Case browserName
                 Case "Comodo Dragon"
                     CacheCleaner.CleanDragon()
                 Case "Comodo IceDragon"

@@ -91,7 +91,8 @@ Module ZipBackup
         End If
     End Sub
     ''' <summary>
-    ''' Every outcome calls ik. Only a normal finish shows the info message; an error shows its own.
+    ''' Every outcome calls DisableProgressbar. Only a normal finish shows the info message; an
+    ''' error shows its own.
     ''' </summary>
     Private Sub BackupWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If e.Cancelled Then
@@ -208,21 +209,20 @@ Module ZipBackup
     ''' </summary>
     Public Sub StartBackup(name As String, processName As String, folder As String)
         backupName = name
-        Dim targetFolder As String = folder
         Dim processes As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcesses()
         For index As Integer = 0 To processes.Length - 1
 
             ' The comparison ignores case.
             If ZipBackup.HasProcessName(processes(index), processName) Then
                 Dim parts As String() = New String() {LocalizedText.CloseProgramPrefix, " ", backupName, " ", LocalizedText.CloseProgramSuffix}
-                Dim answer As DialogResult = MessageBox.Show(String.Concat(parts))
+                MessageBox.Show(String.Concat(parts))
                 My.Forms.MainForm.DisableProgressbar()
                 Exit Sub
             Else
                 Continue For
             End If
         Next
-        If My.Computer.FileSystem.DirectoryExists(targetFolder) Then
+        If My.Computer.FileSystem.DirectoryExists(folder) Then
             If My.Forms.MainForm.ProfilesBackupFile.Checked Then
                 Try
                     My.Forms.MainForm.SaveFileDialog1.FileName = backupName
@@ -230,7 +230,7 @@ Module ZipBackup
                         ' If the worker is already busy, the request is dropped without notice.
                         If backupWorker.IsBusy <> True Then
                             My.Forms.MainForm.StartButton.Enabled = False
-                            folderPath = targetFolder
+                            folderPath = folder
                             backupFilePath = My.Forms.MainForm.SaveFileDialog1.FileName
                             backupWorker.RunWorkerAsync()
                         End If
@@ -247,7 +247,7 @@ Module ZipBackup
                     If My.Forms.MainForm.ModuleinfoOpenFileDialog1.ShowDialog = DialogResult.OK Then
                         If restoreWorker.IsBusy <> True Then
                             My.Forms.MainForm.StartButton.Enabled = False
-                            folderPath = targetFolder
+                            folderPath = folder
                             backupFilePath = My.Forms.MainForm.ModuleinfoOpenFileDialog1.FileName
                             restoreWorker.RunWorkerAsync()
                         End If

@@ -9,9 +9,7 @@ End Module
 
 Module InfoDialog
     Public Sub ShowInfoMessage()
-        Dim s As String
-        s = LocalizedText.InfoMessage
-        Dim x As DialogResult = MessageBox.Show(s, LocalizedText.InfoCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show(LocalizedText.InfoMessage, LocalizedText.InfoCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
 End Module
@@ -19,30 +17,27 @@ End Module
 Module UpdateDownloader
     Public Sub DownloadUpdateAsync()
 
-        Dim WC As New WebClient
-        AddHandler WC.DownloadProgressChanged, AddressOf OnDownloadProgressChanged
-        AddHandler WC.DownloadFileCompleted, AddressOf OnDownloadFileCompleted
-        WC.DownloadFileAsync(New Uri(UiText.akc()), Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & UiText.akd())
+        Dim client As New WebClient
+        AddHandler client.DownloadProgressChanged, AddressOf OnDownloadProgressChanged
+        AddHandler client.DownloadFileCompleted, AddressOf OnDownloadFileCompleted
+        client.DownloadFileAsync(New Uri(UiText.akc()), Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & UiText.akd())
 
     End Sub
     Private Sub OnDownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs)
 
-        Dim bytesin As Double = Double.Parse(e.BytesReceived.ToString)
-        Dim totalbytes As Double = Double.Parse(e.TotalBytesToReceive.ToString)
+        Dim bytesin As Double = e.BytesReceived
+        Dim totalbytes As Double = e.TotalBytesToReceive
         Dim percentage As Double = bytesin / totalbytes * 100
 
-        My.Forms.UpdateForm.UpdateProgressBar.Value = Integer.Parse(Math.Truncate(percentage).ToString)
+        My.Forms.UpdateForm.UpdateProgressBar.Value = CInt(Math.Truncate(percentage))
     End Sub
 
     Private Sub OnDownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
-        Dim s As String = LocalizedText.DownloadCompleteMessage
-        Dim s1 As String = LocalizedText.DownloadCompleteCaption
-        Dim buttons As MessageBoxButtons = MessageBoxButtons.OKCancel
-        Dim result As Integer
+        Dim result As DialogResult
 
         Dim updatefile As String
 
-        result = MessageBox.Show(s, s1, buttons, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        result = MessageBox.Show(LocalizedText.DownloadCompleteMessage, LocalizedText.DownloadCompleteCaption, MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
         If result = DialogResult.OK Then
 
             updatefile = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & UiText.akd()
@@ -57,22 +52,13 @@ Module UpdateDownloader
     End Sub
 
     Public Sub CheckForUpdate()
-        Dim connesso As Boolean
-        connesso = My.Computer.Network.IsAvailable
-
-        If connesso = True Then
-        Else
+        If Not My.Computer.Network.IsAvailable Then
             MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         My.Forms.UpdateForm.UpdateProgressBar.Value = 10
 
-        Dim connected As Boolean = My.Computer.Network.Ping(UiText.ajz())
-
-
-        If connected = True Then
-
-        Else
+        If Not My.Computer.Network.Ping(UiText.ajz()) Then
             MessageBox.Show(LocalizedText.NetworkErrorMessage, LocalizedText.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -95,8 +81,6 @@ Module UpdateDownloader
         End Try
         My.Forms.UpdateForm.UpdateProgressBar.Value = 60
 
-        Dim words As String
-        Dim line As String
         Dim var_file As String
         Dim reader As StreamReader
 
@@ -106,11 +90,8 @@ Module UpdateDownloader
 
             reader = New StreamReader(var_file)
 
-            line = reader.ReadToEnd()
-            words = line
+            My.Forms.UpdateForm.LatestVersionLabel.Text = reader.ReadToEnd()
             reader.Close()
-
-            My.Forms.UpdateForm.LatestVersionLabel.Text = words
 
         End If
 

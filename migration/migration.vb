@@ -61,7 +61,7 @@ Public Class migration
             Try
                 Dim fs As FileStream = File.OpenRead(PercorsoFileBackupEstrai)
                 zipFile = New ZipFile(fs)
-                If Not [String].IsNullOrEmpty("") Then
+                If Not String.IsNullOrEmpty("") Then
                     ' AES encrypted entries are handled automatically
                     zipFile.Password = ""
                 End If
@@ -80,7 +80,7 @@ Public Class migration
                     End If
 
 
-                    Dim entryFileName As [String] = zipEntry.Name
+                    Dim entryFileName As String = zipEntry.Name
                     ' 4K is optimum
                     Dim buffer As Byte() = New Byte(4095) {}
                     Dim zipStream As Stream = zipFile.GetInputStream(zipEntry)
@@ -193,8 +193,6 @@ Public Class migration
     ''' leaves the running conversion and its status alone.
     ''' </summary>
     Public Sub MigrazioneBackupStessoEngine(PercorsoFileBackup As String, PercorsoDestinazione As String, NuovoCommento As String)
-        Dim PasswordPubblica As String = ""
-
         If EstraiWorker.IsBusy Then Exit Sub
         StatoConversione = 0
         PercorsoDestinazioneMigrazione = PercorsoDestinazione
@@ -208,7 +206,7 @@ Public Class migration
             PercorsoFileBackupEstrai = PercorsoFileBackup
 
             ' The random eight-character name keeps each run in its own subfolder.
-            CartellaTemporaneaEstrazione = CStr(LBankPassword())
+            CartellaTemporaneaEstrazione = GeneraNomeRandom()
             PercorsoCartellaRipristino = CartellaTemporanea & "\" & CartellaTemporaneaEstrazione & "\"
             CommentoBackup = NuovoCommento
             My.Computer.FileSystem.CreateDirectory(PercorsoCartellaRipristino)
@@ -229,19 +227,19 @@ Public Class migration
     ''' read, and separate text if the file is missing.
     ''' </summary>
     Public Function LeggiCommentoBackup(PercorsoFileBackup As String)
-        Dim comm As String = ""
+        Dim commento As String = ""
         Dim zipFile As ZipFile = Nothing
         If My.Computer.FileSystem.FileExists(PercorsoFileBackup) Then
             Try
                 Dim fs As FileStream = File.OpenRead(PercorsoFileBackup)
                 zipFile = New ZipFile(fs)
-                If Not [String].IsNullOrEmpty("") Then
+                If Not String.IsNullOrEmpty("") Then
                     ' AES encrypted entries are handled automatically
                     zipFile.Password = ""
                 End If
-                comm = zipFile.ZipFileComment.ToString
+                commento = zipFile.ZipFileComment.ToString
             Catch ex As Exception
-                comm = "HBR_ERROR"
+                commento = "HBR_ERROR"
             Finally
                 If zipFile IsNot Nothing Then
                     zipFile.IsStreamOwner = True
@@ -249,10 +247,10 @@ Public Class migration
                 End If
             End Try
 
-            Return comm
+            Return commento
         Else
-            comm = TextLookup.GetSecondText()
-            Return comm
+            commento = TextLookup.GetSecondText()
+            Return commento
         End If
 
     End Function
@@ -264,9 +262,9 @@ Public Class migration
     Private Sub Compattare(sDir As String, ByVal s As ZipOutputStream, ByVal ultima_cartella As Integer)
         For Each f As String In Directory.GetFiles(sDir)
             Dim fi As New FileInfo(f)
-            Dim filename As [String] = f.Substring(ultima_cartella)
+            Dim filename As String = f.Substring(ultima_cartella)
 
-            Dim entryName As [String] = filename
+            Dim entryName As String = filename
 
             entryName = ZipEntry.CleanName(entryName)
             Dim newEntry As New ZipEntry(entryName)
@@ -301,7 +299,7 @@ Public Class migration
     ''' Builds an eight-character name in which each character is randomly a lowercase letter or a
     ''' digit.
     ''' </summary>
-    Private Function LBankPassword()
+    Private Function GeneraNomeRandom()
         Dim passBase As String = ""
         Dim myCharArrayL As Char() = New Char(25) {"a"c, "b"c, "c"c, "d"c, "e"c, "f"c, "g"c, "h"c, "i"c, "j"c, "k"c, "l"c, "m"c, "n"c, "o"c, "p"c, "q"c, "r"c, "s"c, "t"c, "u"c, "v"c, "w"c, "x"c, "y"c, "z"c}
         Dim myCharArrayN As Char() = New Char(9) {"0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c}
@@ -326,11 +324,9 @@ Public Class migration
         Return passBase
     End Function
     Function Num_Casuale(Low_Num As Integer, High_Num As Integer) As Integer
-        Dim arrondi As Integer
         Randomize()
         ' Rnd returns a value in [0, 1), so the result lies between Low_Num and High_Num
         ' inclusive. Example: with (1, 2), Int(2 * Rnd) + 1 gives 1 or 2.
-        arrondi = Int((High_Num - Low_Num + 1) * Rnd()) + Low_Num
-        Num_Casuale = arrondi
+        Num_Casuale = Int((High_Num - Low_Num + 1) * Rnd()) + Low_Num
     End Function
 End Class

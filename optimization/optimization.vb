@@ -555,7 +555,7 @@ ByVal sKey As String, ByVal sValue As String, Optional ByVal bRaiseException As 
             Case Else
                 ' success
         End Select
-        Return IIf(nResult = 0, False, True)
+        Return nResult <> 0
     End Function
 #End Region
 End Class
