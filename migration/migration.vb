@@ -34,7 +34,7 @@ Public Class migration
         AddHandler EstraiWorker.ProgressChanged, AddressOf EstraiProgressChanged
         AddHandler EstraiWorker.RunWorkerCompleted, AddressOf EstraiRunWorkerCompleted
     End Sub
-    Private Sub fnCreaCartellaTemporanea()
+    Private Sub CreaCartellaTemporanea()
         If Not My.Computer.FileSystem.DirectoryExists(CartellaTemporanea) Then
             ' Create the directory.
             Try
@@ -202,7 +202,7 @@ Public Class migration
         End If
 
         Try
-            fnCreaCartellaTemporanea()
+            CreaCartellaTemporanea()
             PercorsoFileBackupEstrai = PercorsoFileBackup
 
             ' The random eight-character name keeps each run in its own subfolder.

@@ -2,7 +2,7 @@
 ''' A TabControl that draws itself in Gainsboro, with 100 by 30 tabs, black dividers and DimGray
 ''' titles. The selected title is bold only when no icon is drawn.
 ''' </summary>
-Friend NotInheritable Class OwnerDrawTabControl2
+Friend NotInheritable Class FlatTabControl
     Inherits TabControl
 
     Public Sub New()
@@ -29,15 +29,15 @@ Friend NotInheritable Class OwnerDrawTabControl2
 
     End Sub
 
-    Public Function CreatePen(ByVal tColor As Color) As Pen
+    Public Function CreatePen(ByVal color As Color) As Pen
 
-        Return New System.Drawing.Pen(tColor)
+        Return New System.Drawing.Pen(color)
 
     End Function
 
-    Public Function CreateBrush(ByVal tColor As Color) As Brush
+    Public Function CreateBrush(ByVal color As Color) As Brush
 
-        Return New System.Drawing.SolidBrush(tColor)
+        Return New System.Drawing.SolidBrush(color)
 
     End Function
 
